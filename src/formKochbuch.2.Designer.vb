@@ -1,0 +1,52 @@
+Partial Class formKochbuch
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents fraRezept As System.Windows.Forms.GroupBox
+    Private WithEvents cmbKategorien As System.Windows.Forms.ComboBox
+    Private WithEvents mnsKochbuch As System.Windows.Forms.MenuStrip
+    Private WithEvents mnuDatei As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuDateiSpeichern As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuDateiEnde As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuBearbeiten As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuBearbeitenKategorienBearbeiten As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents fraNavigation As System.Windows.Forms.GroupBox
+    Private WithEvents cmdNeu As System.Windows.Forms.Button
+    Private WithEvents cmdLöschen As System.Windows.Forms.Button
+    Private WithEvents cmdZuRezeptablageHinzufügen As System.Windows.Forms.Button
+    Private WithEvents mnuBearbeitenNeu As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuBearbeitenLöschen As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuRezeptablage As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuRezeptablageHinzufügen As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuRezeptablageBearbeiten As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuRezeptablageDrucken As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuExtras As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuHilfe As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuHilfeHilfe As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuHilfeInfo As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuBearbeitenSuchen As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuExtrasOptionen As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents mnuBearbeitenVerschieben As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents Label5 As System.Windows.Forms.Label
+    Private WithEvents ofdÖffnen As System.Windows.Forms.OpenFileDialog
+    Private WithEvents spcKochbuch As HighlightSplitContainer
+    Private WithEvents tlpKochbuch As System.Windows.Forms.ToolTip
+    Private WithEvents mnuGespeichert As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tmrGespeichert As System.Windows.Forms.Timer
+    Private WithEvents mnuRezeptablageLeeren As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuExtrasMenüs As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents SuchenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents cmdRezeptDrucken As System.Windows.Forms.Button
+    Private WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents UpdateSuchenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents UpdateHistoryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents ReleasenotesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents lsvRezepte As System.Windows.Forms.ListView
+End Class

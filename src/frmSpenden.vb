@@ -1,0 +1,23 @@
+Imports ValdaVio.Kochbuch.mdlKochbuch.Übersetzen
+
+Public Class frmSpenden
+
+    Sub New()
+        InitializeComponent()
+        TranslateControl(Me)
+
+        Dim sName As String
+        ' Next excludes its upper bound, so this yields only 1 or 2, picking each name about half
+        ' the time.
+        If New Random().Next(1, 3) = 1 Then
+            sName = "Max"
+        Else
+            sName = "Erika"
+        End If
+        txtBankVerbindung.Text = String.Format(txtBankVerbindung.Text, sName)
+    End Sub
+
+    Private Sub lnkPayPal_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPayPal.LinkClicked
+        Process.Start("https://www.spendenseite.example/spenden/kochbuch")
+    End Sub
+End Class

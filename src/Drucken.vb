@@ -115,7 +115,7 @@ Public Class Drucken
                     Dim BildSize As SizeF
                     ' BildSize is computed only for a picture beside the text. Otherwise it
                     ' stays zero, and the space check falls back to five lines.
-                    If Bild IsNot Nothing AndAlso mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.Beide Then
+                    If Bild IsNot Nothing AndAlso mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.RechtsOben Then
                         BildSize = ErmittelBildGröße(mdlKochbuch.Einstellungen.DruckenBildPosition, Bild.Size, e.MarginBounds, PositionY)
                     End If
 
@@ -134,7 +134,7 @@ Public Class Drucken
                     DruckeÜberschrift(tmpVerweis, e.Graphics, e.MarginBounds)
 
                     Dim Posy As RectangleF
-                    If Bild IsNot Nothing AndAlso mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.Beide Then
+                    If Bild IsNot Nothing AndAlso mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.RechtsOben Then
                         Dim BildAnzeigePos As New PointF(e.MarginBounds.Right - BildSize.Width, PositionY)
                         Posy = New RectangleF(BildAnzeigePos, BildSize)
                         e.Graphics.DrawImage(Bild, Posy)
@@ -331,7 +331,7 @@ Public Class Drucken
             ' Beside the text, or with several recipes per page, the picture box is 30% of the
             ' margin width with a near-unlimited height, so width is the limit. For example, a
             ' width of 650 gives 195.
-            If bildPosition = EDruckPosition.Beide OrElse Not mdlKochbuch.Einstellungen.DruckenEinRezeptProSeite Then
+            If bildPosition = EDruckPosition.RechtsOben OrElse Not mdlKochbuch.Einstellungen.DruckenEinRezeptProSeite Then
                 anzeigeGröße.Width = marginBounds.Width * 0.3!
                 anzeigeGröße.Height = 1000000
             Else

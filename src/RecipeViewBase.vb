@@ -662,19 +662,19 @@ Partial Public Class RecipeViewBase
 #Region "Sonstige Methoden"
     Public Sub Translate()
         ' Indices 0 to 5 match the six tooltips of each rating control.
-        usbBewertung(0) = Übersetzen.Translate("Bewertung0")
-        usbBewertung(1) = Übersetzen.Translate("Bewertung1")
-        usbBewertung(2) = Übersetzen.Translate("Bewertung2")
-        usbBewertung(3) = Übersetzen.Translate("Bewertung3")
-        usbBewertung(4) = Übersetzen.Translate("Bewertung4")
-        usbBewertung(5) = Übersetzen.Translate("Bewertung5")
+        usbBewertung.ToolTips(0) = Übersetzen.Translate("Bewertung0")
+        usbBewertung.ToolTips(1) = Übersetzen.Translate("Bewertung1")
+        usbBewertung.ToolTips(2) = Übersetzen.Translate("Bewertung2")
+        usbBewertung.ToolTips(3) = Übersetzen.Translate("Bewertung3")
+        usbBewertung.ToolTips(4) = Übersetzen.Translate("Bewertung4")
+        usbBewertung.ToolTips(5) = Übersetzen.Translate("Bewertung5")
 
-        usbSchwierigkeit(0) = Übersetzen.Translate("Schwierigkeit0")
-        usbSchwierigkeit(1) = Übersetzen.Translate("Schwierigkeit1")
-        usbSchwierigkeit(2) = Übersetzen.Translate("Schwierigkeit2")
-        usbSchwierigkeit(3) = Übersetzen.Translate("Schwierigkeit3")
-        usbSchwierigkeit(4) = Übersetzen.Translate("Schwierigkeit4")
-        usbSchwierigkeit(5) = Übersetzen.Translate("Schwierigkeit5")
+        usbSchwierigkeit.ToolTips(0) = Übersetzen.Translate("Schwierigkeit0")
+        usbSchwierigkeit.ToolTips(1) = Übersetzen.Translate("Schwierigkeit1")
+        usbSchwierigkeit.ToolTips(2) = Übersetzen.Translate("Schwierigkeit2")
+        usbSchwierigkeit.ToolTips(3) = Übersetzen.Translate("Schwierigkeit3")
+        usbSchwierigkeit.ToolTips(4) = Übersetzen.Translate("Schwierigkeit4")
+        usbSchwierigkeit.ToolTips(5) = Übersetzen.Translate("Schwierigkeit5")
     End Sub
 
     Public Sub SelectNameTextBox()

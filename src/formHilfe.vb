@@ -1,5 +1,4 @@
 Imports System.IO
-Imports ValdaVio.Kochbuch.Übersetzen
 Public Class formHilfe
 	Inherits Form
 
@@ -15,7 +14,7 @@ Public Class formHilfe
 
 		' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
-		TranslateControl(Me)
+		Übersetzen.TranslateControl(Me)
 
 		' The help file is looked up as Hilfe-<language>.rtf next to the program, with the English
 		' file as fallback.
@@ -24,7 +23,7 @@ Public Class formHilfe
 			hilfePath = Path.Combine(Application.StartupPath, "Hilfe-English.rtf")
 			If Not IO.File.Exists(hilfePath) Then
                 ' The message names the language file, not the English fallback.
-                MessageBox.Show(Translate("HilfeNichtVorhanden", "Hilfe-" & Einstellungen.ProgrammSprache & ".rtf"), Translate("Hilfe"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                MessageBox.Show(Übersetzen.Translate("HilfeNichtVorhanden", "Hilfe-" & Einstellungen.ProgrammSprache & ".rtf"), Übersetzen.Translate("Hilfe"), MessageBoxButtons.OK, MessageBoxIcon.Error)
 				Me.Close()
 				Return
 			End If
@@ -32,7 +31,7 @@ Public Class formHilfe
 		Try
 			rtfHilfe.LoadFile(hilfePath)
 		Catch ex As Exception
-            MessageBox.Show(Translate("Fehler", ex.Message), Translate("Hilfe"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(Übersetzen.Translate("Fehler", ex.Message), Übersetzen.Translate("Hilfe"), MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Me.Close()
 		End Try
 	End Sub

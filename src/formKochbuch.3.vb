@@ -552,7 +552,7 @@ Partial Public Class formKochbuch
 
 #End Region
 
-    Private Sub SelectRecipe(ByVal recipeKey As Integer, Optional ByVal KategorieKey As Integer = -2)
+    Private Overloads Sub SelectRecipe(ByVal recipeKey As Integer, Optional ByVal KategorieKey As Integer = -2)
         ' The default -2 lets SelectRecipes determine the category.
         SelectRecipes({recipeKey}, KategorieKey, True)
     End Sub

@@ -72,6 +72,14 @@ Partial Public Class formKochbuch
         End If
     End Sub
 
+    ''' <summary>
+    ''' After recipes were restored: the list is built again and they are selected.
+    ''' </summary>
+    Private Sub RefreshAndSelectRecipes(recipes As IList(Of Integer), categoryKey As Integer)
+        Aktualisieren()
+        SelectRecipes(recipes, categoryKey)
+    End Sub
+
     Private Sub RezeptMarkieren(recipeKey As Integer, searchPattern As String)
         SelectRecipe(recipeKey, -2)
         ' Run the tick now, not when the timer fires, so that recipeView.RecipeKey is set before
@@ -516,7 +524,7 @@ Partial Public Class formKochbuch
         ' after they exist.
         AddHandler einstellungen.SyncEnabledChanged,
             Sub(enabled As Boolean)
-                mnuSynchronisieren.Enabled = enabled
+                syncMenu.Enabled = enabled
                 mnuDateiSynchronisieren.Enabled = enabled
             End Sub
         ' Dieser Aufruf ist für den Designer erforderlich.

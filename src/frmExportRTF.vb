@@ -51,7 +51,7 @@ Public Class frmExportRTF
 
         End If
 
-        If Update.IsRunningOnMono() Then
+        If UpdateLib.Update.IsRunningOnMono() Then
             pgbExport.MarqueeAnimationSpeed = 1000
         End If
     End Sub

@@ -1,10 +1,8 @@
-Imports ValdaVio.Kochbuch.mdlKochbuch.Übersetzen
-
 Public Class frmSpenden
 
     Sub New()
         InitializeComponent()
-        TranslateControl(Me)
+        Übersetzen.TranslateControl(Me)
 
         Dim sName As String
         ' Next excludes its upper bound, so this yields only 1 or 2, picking each name about half

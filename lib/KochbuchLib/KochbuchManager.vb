@@ -1,0 +1,360 @@
+Imports System.IO
+Imports System.Threading
+Imports ValdaVio.TranslationLib
+
+''' <summary>
+''' Holds one cookbook: loads and saves its files, runs the commands with undo, keeps the print list
+''' and the pictures, and reloads when another instance changes the files on disk. Its events are
+''' raised on the thread that created it (the UI thread).
+''' </summary>
+Public Class KochbuchManager
+    Implements IDisposable
+
+    Public Shared Property Übersetzen As Translation
+
+    Private ReadOnly dateiPfad, menüsPfad, backupPfad, bilderPfad, thumbPfad As String
+    Private ReadOnly context As SynchronizationContext
+    Private ReadOnly watchers As New List(Of FileSystemWatcher)
+    Private letztesSpeichern As Date
+
+    Public Event Reloaded()
+    Public Event UnusedPicturesFound(unusedPictures As ISet(Of String), unusedPicturesSize As Long)
+    Public Event FileToImport(files As List(Of String))
+    Public Event ServerChanged(server As KochbuchServer)
+    Public Event FilesReadOnlyChanged(isReadOnly As Boolean)
+    Public Event Saved(success As Boolean)
+    Public Event DoCommitChanges()
+    Public Event NewPictureAvailable(bild As String, success As Boolean)
+
+    Public Sub New(kochbuchDateiPfad As String, kochbuchMenüsPfad As String, kochbuchBackupPfad As String, kochbuchBilderPfad As String, kochbuchBilderThumbPfad As String)
+        dateiPfad = kochbuchDateiPfad
+        menüsPfad = kochbuchMenüsPfad
+        backupPfad = kochbuchBackupPfad
+        bilderPfad = kochbuchBilderPfad
+        thumbPfad = kochbuchBilderThumbPfad
+        context = If(SynchronizationContext.Current, New WindowsFormsSynchronizationContext)
+        recipeBox = New RecipeBox(Me)
+    End Sub
+
+    Public Property SyncEnabled As Boolean
+    Public Property MainView As IView
+    ''' <summary>
+    ''' True while the main window is active.
+    ''' </summary>
+    Public Property ViewActive As Boolean
+    Public ReadOnly Property Data As KochbuchData
+    Public ReadOnly Property Server As KochbuchServer
+    Public ReadOnly Property recipeBox As RecipeBox
+    Public ReadOnly Property invoker As New Invoker
+    Public ReadOnly Property FilesReadOnly As Boolean
+
+    Private Sub Post(action As Action)
+        context.Post(Sub(state) action(), Nothing)
+    End Sub
+
+#Region "Dateien"
+    ''' <summary>
+    ''' Loads the cookbook and menus files; a missing cookbook file is created with the default
+    ''' categories. The files are opened read-only when asked or when they can't be written.
+    ''' Reloaded follows once the message loop runs.
+    ''' </summary>
+    Public Sub LoadFiles(openReadOnly As Boolean)
+        Dim neu = Not File.Exists(dateiPfad)
+        Dim geladen As New KochbuchData
+        Try
+            If neu Then
+                AddDefaultCategories(geladen)
+            Else
+                Database.LoadKochbuch(dateiPfad, geladen)
+            End If
+            If File.Exists(menüsPfad) Then geladen.Menüs = Database.LoadMenüs(menüsPfad)
+        Catch ex As Exception
+            _Data = Nothing
+            MainView?.ErrorMessage(Übersetzen.Translate("Fehler", ex.Message))
+            Post(Sub() RaiseEvent Reloaded())
+            Return
+        End Try
+        SetReadOnly(openReadOnly OrElse Not IsWritable(dateiPfad) OrElse Not IsWritable(menüsPfad))
+        _Data = geladen
+        invoker.Clear()
+        If neu AndAlso Not FilesReadOnly Then
+            ' The new file is written at once, without Saved: the window may not be built yet.
+            Try
+                WriteFiles()
+            Catch
+                geladen.Gespeichert = False
+            End Try
+        End If
+        Watch()
+        Post(Sub() RaiseEvent Reloaded())
+        Dim benutzt = geladen.Rezepte.Values.SelectMany(Function(r) r.Bilder).ToList
+        Tasks.Task.Run(Sub() FindUnusedPictures(benutzt))
+    End Sub
+
+    ''' <summary>
+    ''' Saves pending changes and loads the files again.
+    ''' </summary>
+    Public Sub Reload(openReadOnly As Boolean)
+        EnsureConsistentData()
+        If Not IsSaved() Then Save(False)
+        LoadFiles(openReadOnly)
+    End Sub
+
+    Private Sub SetReadOnly(value As Boolean)
+        If value <> _FilesReadOnly Then
+            _FilesReadOnly = value
+            RaiseEvent FilesReadOnlyChanged(value)
+        End If
+    End Sub
+
+    Private Shared Function IsWritable(datei As String) As Boolean
+        Try
+            Dim neu = Not File.Exists(datei)
+            Using New FileStream(datei, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+            End Using
+            If neu Then File.Delete(datei)
+            Return True
+        Catch
+            Return False
+        End Try
+    End Function
+
+    Private Sub AddDefaultCategories(data As KochbuchData)
+        For Each name In Übersetzen.Translate("StandardKategorien").Split(","c)
+            data.AddCategory(New Kategorie(name.Trim, String.Empty), data.Kategorien.Count)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Writes the cookbook and menus files. Read-only files are left alone.
+    ''' </summary>
+    Public Sub Save(userInitiated As Boolean)
+        If Data Is Nothing OrElse FilesReadOnly Then Return
+        EnsureConsistentData()
+        Try
+            WriteFiles()
+            RaiseEvent Saved(True)
+        Catch ex As Exception
+            RaiseEvent Saved(False)
+            MainView?.ErrorMessage(Übersetzen.Translate("Fehler", ex.Message))
+        End Try
+    End Sub
+
+    Private Sub WriteFiles()
+        letztesSpeichern = Date.Now
+        Database.SaveKochbuch(dateiPfad, Data, Data.Rezepte.Values)
+        Database.SaveMenüs(menüsPfad, Data.Menüs)
+        letztesSpeichern = Date.Now
+        Data.Gespeichert = True
+    End Sub
+
+    Public Function IsSaved() As Boolean
+        Return Data Is Nothing OrElse Data.Gespeichert
+    End Function
+
+    ''' <summary>
+    ''' Watches both files; a change that this manager did not write reloads them, unless there are
+    ''' unsaved changes, which win and are written at the next save.
+    ''' </summary>
+    Private Sub Watch()
+        StopWatching()
+        For Each datei In {dateiPfad, menüsPfad}
+            Try
+                Dim watcher As New FileSystemWatcher(Path.GetDirectoryName(datei), Path.GetFileName(datei))
+                AddHandler watcher.Changed, Sub() Post(AddressOf ExternalChange)
+                watcher.EnableRaisingEvents = True
+                watchers.Add(watcher)
+            Catch
+            End Try
+        Next
+    End Sub
+
+    Private Sub StopWatching()
+        For Each watcher In watchers
+            watcher.Dispose()
+        Next
+        watchers.Clear()
+    End Sub
+
+    Private Sub ExternalChange()
+        If Data IsNot Nothing AndAlso Date.Now.Subtract(letztesSpeichern).TotalSeconds > 3 AndAlso IsSaved() Then
+            letztesSpeichern = Date.Now
+            LoadFiles(FilesReadOnly)
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopWatching()
+    End Sub
+
+    ''' <summary>
+    ''' Copies the cookbook and menus files into the backup folder, named after name or, when it is
+    ''' empty, after the date.
+    ''' </summary>
+    Public Shared Sub BackupErstellen(name As String, backupPfad As String, kochbuchDateiPfad As String, kochbuchMenüsPfad As String)
+        If String.IsNullOrEmpty(name) Then name = "Backup " & Date.Now.ToString("yyyy-MM-dd")
+        Directory.CreateDirectory(backupPfad)
+        File.Copy(kochbuchDateiPfad, Path.Combine(backupPfad, name & Path.GetExtension(kochbuchDateiPfad)), True)
+        If File.Exists(kochbuchMenüsPfad) Then File.Copy(kochbuchMenüsPfad, Path.Combine(backupPfad, name & Path.GetExtension(kochbuchMenüsPfad)), True)
+    End Sub
+#End Region
+
+#Region "Rezepte"
+    ''' <summary>
+    ''' Asks the open views to commit their pending edits.
+    ''' </summary>
+    Public Sub EnsureConsistentData()
+        RaiseEvent DoCommitChanges()
+    End Sub
+
+    Public Sub ExecuteCommand(command As KochbuchCommand)
+        If Data Is Nothing Then Return
+        EnsureConsistentData()
+        invoker.Execute(command, Data)
+    End Sub
+
+    Public Sub Undo()
+        If Data Is Nothing Then Return
+        EnsureConsistentData()
+        invoker.Undo(Data)
+    End Sub
+
+    Public Sub Redo()
+        If Data Is Nothing Then Return
+        EnsureConsistentData()
+        invoker.Redo(Data)
+    End Sub
+
+    Public Function getSortedRecipes() As IEnumerable(Of Rezept)
+        Return Data.Rezepte.Values.OrderBy(Function(r) r.Name, StringComparer.CurrentCultureIgnoreCase)
+    End Function
+
+    ''' <summary>
+    ''' A copy of the recipe for the editor, or Nothing for an unknown key.
+    ''' </summary>
+    Public Function BeginEditingRecipe(recipeKey As Integer) As Rezept
+        Return Data?.FindRezeptByKey(recipeKey)?.Clone
+    End Function
+
+    ''' <summary>
+    ''' Takes the edited copy into the cookbook when its content differs.
+    ''' </summary>
+    Public Sub CommitEditedRecipe(recipe As Rezept)
+        If recipe Is Nothing OrElse Data Is Nothing OrElse FilesReadOnly Then Return
+        Dim original = Data.FindRezeptByKey(recipe.Key)
+        If original Is Nothing OrElse original.IsContentEqual(recipe) Then Return
+        Dim neu = recipe.Clone
+        neu.Modified = True
+        Data.Rezepte(neu.Key) = neu
+        Data.OnDataChanged(Nothing, {neu.Key}, neu.Bilder.Except(original.Bilder).Union(original.Bilder.Except(neu.Bilder)).ToList)
+    End Sub
+#End Region
+
+#Region "Bilder"
+    ''' <summary>
+    ''' Copies the file into the picture folder under a name no other picture has and puts that name
+    ''' into the list at index (-1 appends). Returns the index, or -1 when the file can't be copied.
+    ''' </summary>
+    Public Function AddPicture(datei As String, bilder As List(Of String), index As Integer) As Integer
+        Try
+            Directory.CreateDirectory(bilderPfad)
+            Dim name = Path.GetFileName(datei)
+            Dim ziel = Path.Combine(bilderPfad, name)
+            If Not String.Equals(Path.GetFullPath(datei), Path.GetFullPath(ziel), StringComparison.OrdinalIgnoreCase) Then
+                Dim nummer = 1
+                While File.Exists(ziel)
+                    nummer += 1
+                    name = Path.GetFileNameWithoutExtension(datei) & " (" & nummer & ")" & Path.GetExtension(datei)
+                    ziel = Path.Combine(bilderPfad, name)
+                End While
+                File.Copy(datei, ziel)
+            End If
+            If index < 0 OrElse index > bilder.Count Then index = bilder.Count
+            bilder.Insert(index, name)
+            Return index
+        Catch
+            Return -1
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The path of the picture, or of its thumbnail. A missing thumbnail is made in the background
+    ''' (NewPictureAvailable follows); meanwhile the picture itself is given.
+    ''' </summary>
+    Public Function GetPicturePath(bildName As String, bigPicture As Boolean) As String
+        Dim bild = Path.Combine(bilderPfad, bildName)
+        If Not File.Exists(bild) Then Return Nothing
+        If bigPicture Then Return bild
+        Dim thumb = Path.Combine(thumbPfad, bildName)
+        If File.Exists(thumb) Then Return thumb
+        Tasks.Task.Run(Sub()
+                           Dim success = False
+                           Try
+                               Directory.CreateDirectory(thumbPfad)
+                               Using bmp = New ThumbnailImageCreator(False, Drawing.Color.White).CreateThumbnail(bild, New Drawing.Size(400, 400))
+                                   bmp.Save(thumb, Drawing.Imaging.ImageFormat.Jpeg)
+                               End Using
+                               success = True
+                           Catch
+                           End Try
+                           Post(Sub() RaiseEvent NewPictureAvailable(bildName, success))
+                       End Sub)
+        Return bild
+    End Function
+
+    Public Function GetRecipesWithPicture(bildName As String) As ICollection(Of Rezept)
+        Return Data.Rezepte.Values.Where(Function(r) r.Bilder.Contains(bildName)).ToList
+    End Function
+
+    Private Sub FindUnusedPictures(benutzt As ICollection(Of String))
+        Try
+            If Not Directory.Exists(bilderPfad) Then Return
+            Dim unbenutzt As New HashSet(Of String)
+            Dim größe As Long
+            For Each datei In New DirectoryInfo(bilderPfad).GetFiles()
+                If Not benutzt.Contains(datei.Name) Then
+                    unbenutzt.Add(datei.Name)
+                    größe += datei.Length
+                End If
+            Next
+            If unbenutzt.Count > 0 Then Post(Sub() RaiseEvent UnusedPicturesFound(unbenutzt, größe))
+        Catch
+        End Try
+    End Sub
+#End Region
+
+#Region "Import"
+    Public Function checkClipboard(text As String, programmSprache As String, rkmmKategorienImportieren As Boolean, sonderzeichen As Boolean) As ImportResult
+        Return Nothing
+    End Function
+
+    Public Function Import(files As List(Of String), rkmmKategorienImportieren As Boolean, programmSprache As String, sonderzeichen As Boolean) As ImportResult
+        Throw New NotImplementedException()
+    End Function
+
+    Public Sub CheckCommandLine()
+    End Sub
+
+    Public Shared Function CheckCommandlineRemote(kochbuchDateiPfad As String) As Boolean
+        Return False
+    End Function
+#End Region
+
+#Region "Synchronisieren"
+    Public Function GetRecipeConflict(recipeUid As Long) As RezeptConflictUser
+        Return Nothing
+    End Function
+
+    Public Sub LoginNewToken(token As String)
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Sub LogoutSyncro()
+        Throw New NotImplementedException()
+    End Sub
+
+    Public Sub RemoveDefaultCategories()
+        Throw New NotImplementedException()
+    End Sub
+#End Region
+End Class

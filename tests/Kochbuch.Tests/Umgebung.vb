@@ -1,0 +1,79 @@
+Imports System.IO
+Imports ValdaVio.Kochbuch
+Imports ValdaVio.TranslationLib
+Imports ValdaVio.UpdateLib
+
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Sets up what Sub Main sets up before the main window is made, in a new temporary folder used
+''' as portable program folder: settings, translation and updater.
+''' </summary>
+Public Module Umgebung
+    Public Function NeuerOrdner() As String
+        Dim ordner = Path.Combine(Path.GetTempPath(), "KochbuchTest", Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(ordner)
+        Return ordner & Path.DirectorySeparatorChar
+    End Function
+
+    Public Function Starten(Optional sprache As String = "German") As String
+        Dim ordner = NeuerOrdner()
+        mdlKochbuch.Portable = True
+        mdlKochbuch.UpdateEnabled = True
+        mdlKochbuch.Speicherung = ordner
+        mdlKochbuch.Einstellungen = New clsEinstellungen(ordner, ordner)
+        mdlKochbuch.Einstellungen.Intro = False
+        mdlKochbuch.Übersetzen = New Translation(Path.Combine(ordner, "Sprachen"), ValdaVio.Kochbuch.My.Resources.Resources.English)
+        ValdaVio.KochbuchLib.KochbuchManager.Übersetzen = mdlKochbuch.Übersetzen
+        mdlKochbuch.Übersetzen.AddLanguage("German", "Deutsch", ValdaVio.Kochbuch.My.Resources.Resources.German)
+        mdlKochbuch.Übersetzen.AddLanguage("English", "English", ValdaVio.Kochbuch.My.Resources.Resources.English)
+        mdlKochbuch.Einstellungen.ProgrammSprache = sprache
+        mdlKochbuch.Übersetzen.Load(sprache)
+        mdlKochbuch.ProgrammUpdate = New Update("Kochbuch", "Kochbuch.exe", New Version(4, 0, 0), ordner, ordner, Path.Combine(ordner, "UpdateServer.txt"), {"https://update.example/kochbuchneu/"}, "0")
+        Return ordner
+    End Function
+
+    ''' <summary>
+    ''' Lets posted events and timers run, as the message loop would.
+    ''' </summary>
+    Public Sub Warten(Optional millisekunden As Integer = 300)
+        Dim ende = Date.Now.AddMilliseconds(millisekunden)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Date.Now < ende
+    End Sub
+
+    ''' <summary>
+    ''' Makes and shows the main window as Sub Main does, without the blocking message loop.
+    ''' </summary>
+    Public Function Hauptfenster() As formKochbuch
+        Dim fenster As New formKochbuch(mdlKochbuch.Einstellungen)
+        fenster.Show()
+        Warten()
+        Return fenster
+    End Function
+
+    ''' <summary>
+    ''' A private member of an object of the program, e.g. a control or a handler.
+    ''' </summary>
+    Public Function Feld(Of T)(objekt As Object, name As String) As T
+        Dim typ = objekt.GetType
+        Do
+            Dim f = typ.GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+            If f IsNot Nothing Then Return CType(f.GetValue(objekt), T)
+            Dim p = typ.GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+            If p IsNot Nothing Then Return CType(p.GetValue(objekt), T)
+            typ = typ.BaseType
+        Loop While typ IsNot Nothing
+        Throw New MissingMemberException(objekt.GetType.Name, name)
+    End Function
+
+    Public Sub Aufrufen(objekt As Object, name As String, ParamArray args As Object())
+        objekt.GetType.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(objekt, args)
+    End Sub
+
+    Public Sub Klicken(objekt As Object, handler As String)
+        Aufrufen(objekt, handler, objekt, EventArgs.Empty)
+    End Sub
+End Module

@@ -2,7 +2,7 @@
 ''' A loaded cookbook: recipes, categories, menus and the sync account. Every change goes through
 ''' the Friend methods below, which mark the cookbook unsaved and raise DataChanged.
 ''' </summary>
-Public Class KochbuchData
+Partial Public Class KochbuchData
 
     Public Event DataChanged(kategorienKey As ICollection(Of Integer), rezepteKey As ICollection(Of Integer), bilderKey As ICollection(Of String))
 
@@ -41,10 +41,6 @@ Public Class KochbuchData
         Dim quellen = Rezepte.Values.Select(Function(r) r.Quelle.Trim).Where(Function(q) q.Length > 0).Distinct(StringComparer.CurrentCultureIgnoreCase).ToList
         quellen.Sort(StringComparer.CurrentCultureIgnoreCase)
         Return quellen
-    End Function
-
-    Public Function ConvertServerRezeptToLocal(rezept As RezeptUid) As Rezept
-        Throw New NotImplementedException()
     End Function
 
     Friend Function NextRecipeKey() As Integer

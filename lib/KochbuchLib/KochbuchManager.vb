@@ -7,7 +7,7 @@ Imports ValdaVio.TranslationLib
 ''' and the pictures, and reloads when another instance changes the files on disk. Its events are
 ''' raised on the thread that created it (the UI thread).
 ''' </summary>
-Public Class KochbuchManager
+Partial Public Class KochbuchManager
     Implements IDisposable
 
     Public Shared Property Übersetzen As Translation
@@ -36,14 +36,12 @@ Public Class KochbuchManager
         recipeBox = New RecipeBox(Me)
     End Sub
 
-    Public Property SyncEnabled As Boolean
     Public Property MainView As IView
     ''' <summary>
     ''' True while the main window is active.
     ''' </summary>
     Public Property ViewActive As Boolean
     Public ReadOnly Property Data As KochbuchData
-    Public ReadOnly Property Server As KochbuchServer
     Public ReadOnly Property recipeBox As RecipeBox
     Public ReadOnly Property invoker As New Invoker
     Public ReadOnly Property FilesReadOnly As Boolean
@@ -323,38 +321,4 @@ Public Class KochbuchManager
     End Sub
 #End Region
 
-#Region "Import"
-    Public Function checkClipboard(text As String, programmSprache As String, rkmmKategorienImportieren As Boolean, sonderzeichen As Boolean) As ImportResult
-        Return Nothing
-    End Function
-
-    Public Function Import(files As List(Of String), rkmmKategorienImportieren As Boolean, programmSprache As String, sonderzeichen As Boolean) As ImportResult
-        Throw New NotImplementedException()
-    End Function
-
-    Public Sub CheckCommandLine()
-    End Sub
-
-    Public Shared Function CheckCommandlineRemote(kochbuchDateiPfad As String) As Boolean
-        Return False
-    End Function
-#End Region
-
-#Region "Synchronisieren"
-    Public Function GetRecipeConflict(recipeUid As Long) As RezeptConflictUser
-        Return Nothing
-    End Function
-
-    Public Sub LoginNewToken(token As String)
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Sub LogoutSyncro()
-        Throw New NotImplementedException()
-    End Sub
-
-    Public Sub RemoveDefaultCategories()
-        Throw New NotImplementedException()
-    End Sub
-#End Region
 End Class

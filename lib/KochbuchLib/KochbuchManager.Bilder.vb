@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Threading
 
 Partial Public Class KochbuchManager
 

@@ -70,7 +70,11 @@ Public Module Umgebung
     End Function
 
     Public Sub Aufrufen(objekt As Object, name As String, ParamArray args As Object())
-        objekt.GetType.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(objekt, args)
+        Dim typ = objekt.GetType
+        While typ.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly) Is Nothing
+            typ = typ.BaseType
+        End While
+        typ.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly).Invoke(objekt, args)
     End Sub
 
     Public Sub Klicken(objekt As Object, handler As String)

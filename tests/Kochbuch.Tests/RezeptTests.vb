@@ -159,8 +159,7 @@ Public Class RezeptTests
             Threading.Thread.Sleep(3500)
             anderer.ExecuteCommand(New AddRezept(0, Nothing))
             anderer.Save(False)
-            Warten(3000)
-            Assert.Equal(1, Manager(fenster).Data.Rezepte.Count)
+            Assert.True(WartenBis(Function() Manager(fenster).Data.Rezepte.Count = 1))
             Assert.Equal(1, Feld(Of ListView)(fenster, "lsvRezepte").Items.Count + If(Feld(Of ComboBox)(fenster, "cmbKategorien").SelectedIndex = 0, 0, 1))
             fenster.Close()
         End Using
@@ -224,7 +223,7 @@ Public Class RezeptTests
         Dim gefunden As ISet(Of String) = Nothing
         AddHandler manager.UnusedPicturesFound, Sub(bilder, größe) gefunden = bilder
         manager.LoadFiles(False)
-        Warten(1000)
+        Assert.True(WartenBis(Function() gefunden IsNot Nothing))
         Assert.Contains("frei.jpg", gefunden)
         Assert.DoesNotContain("benutzt.jpg", gefunden)
     End Sub

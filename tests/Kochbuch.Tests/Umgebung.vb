@@ -45,6 +45,19 @@ Public Module Umgebung
     End Sub
 
     ''' <summary>
+    ''' Lets the message loop run until the condition holds, at most the given time.
+    ''' </summary>
+    Public Function WartenBis(bedingung As Func(Of Boolean), Optional millisekunden As Integer = 10000) As Boolean
+        Dim ende = Date.Now.AddMilliseconds(millisekunden)
+        Do Until bedingung()
+            If Date.Now > ende Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>
     ''' Makes and shows the main window as Sub Main does, without the blocking message loop.
     ''' </summary>
     Public Function Hauptfenster() As formKochbuch

@@ -9,8 +9,10 @@ Imports System.Text
 Public Class ExportLatex
     Inherits Export
 
-    ''' <summary>Characters beyond Latin-1 and Latin Extended-A that inputenc (utf8) knows.</summary>
-    Private Const WeitereZeichen As String = "–—‘’‚“”„•…€"
+    ''' <summary>Characters beyond Latin-1 and Latin Extended-A that inputenc (utf8) knows (VB reads “ and ” as quotes, hence ChrW).</summary>
+    Private Const WeitereZeichen As String = "–—‘’‚„•…€" & ChrW(&H201C) & ChrW(&H201D)
+    ''' <summary>Characters of Latin Extended-A that it doesn't know.</summary>
+    Private Const FehlendeZeichen As String = "ĦħĸĿŀŉŦŧſ"
 
     Public Sub New(kochbuch As KochbuchData, auswahlRezepte As IList(Of Rezept), bilderPfad As String, bilderThumbPfad As String)
         MyBase.New(kochbuch, auswahlRezepte, bilderPfad, bilderThumbPfad)
@@ -75,7 +77,7 @@ Public Class ExportLatex
                 Case Else
                     If AscW(c) < 32 OrElse (AscW(c) >= 127 AndAlso AscW(c) < 160) Then
                         ' control characters are left out
-                    ElseIf AscW(c) < &H180 OrElse WeitereZeichen.IndexOf(c) >= 0 Then
+                    ElseIf (AscW(c) < &H180 AndAlso FehlendeZeichen.IndexOf(c) < 0) OrElse WeitereZeichen.IndexOf(c) >= 0 Then
                         sb.Append(c)
                     Else
                         sb.Append("?"c)

@@ -31,7 +31,7 @@ Public Class ExportReze
             Dim auszug As New KochbuchData
             For Each k In kochbuch.Kategorien
                 If ganzesKochbuch OrElse rezepte.Any(Function(r) r.Kategorien.Contains(k.Key)) Then
-                    auszug.AddCategory(New Kategorie(k.Name, k.Beschreibung) With {.Key = k.Key}, auszug.Kategorien.Count)
+                    auszug.AddCategory(k, auszug.Kategorien.Count)
                 End If
             Next
 
@@ -45,7 +45,7 @@ Public Class ExportReze
                         If bilderExportieren Then BilderSchreiben(ziel, bilderOrdner & "/", auflösung, qualität)
                     End Using
                 Else
-                    File.Copy(temp, datei, True)
+                    File.WriteAllBytes(datei, File.ReadAllBytes(temp))
                     If bilderExportieren Then
                         Using ziel As New Ziel(Path.Combine(Path.GetDirectoryName(Path.GetFullPath(datei)), bilderOrdner), False)
                             BilderSchreiben(ziel, String.Empty, auflösung, qualität)

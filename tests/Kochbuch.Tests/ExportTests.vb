@@ -221,6 +221,21 @@ Public Class ExportTests
     End Sub
 
     <Fact>
+    Public Sub OhneMailprogrammWirftSendEmailSaveKochbuchException()
+        Dim pfad = Environment.GetEnvironmentVariable("PATH")
+        Using manager = Kochbuch()
+            Dim export As New ExportLatex(manager.Data, Nothing, mdlKochbuch.Einstellungen.KochbuchBilderPfad, mdlKochbuch.Einstellungen.KochbuchBilderThumbPfad)
+            export.Export(NeuerOrdner() & "a.tex")
+            Try
+                Environment.SetEnvironmentVariable("PATH", NeuerOrdner())
+                Assert.Throws(Of SaveKochbuchException)(Sub() export.SendEmail("Text"))
+            Finally
+                Environment.SetEnvironmentVariable("PATH", pfad)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J21_KompressionVerkleinertNurDieJpegBilder()
         Using manager = Kochbuch()
             Dim kompression As New frmBildKompression(-1, Size.Empty)

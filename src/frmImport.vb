@@ -174,6 +174,11 @@ Public Class frmImport
             e.NewValue = e.CurrentValue
         End If
     End Sub
+
+    Private Sub lsvRezepte_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lsvRezepte.ItemChecked
+        ' Mono raises ItemCheck but ignores its NewValue, so an identical recipe is unchecked here.
+        If e.Item.Checked AndAlso e.Item.Group Is lsvRezepte.Groups("identical") Then e.Item.Checked = False
+    End Sub
 #End Region
 
     ''' <summary>

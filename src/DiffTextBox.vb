@@ -30,6 +30,8 @@ Public Class DiffTextBox
 
         ' Clears the box first, so repeated calls never append to an earlier diff.
         rtfDiff.Text = String.Empty
+        ' Mono keeps the colours only when the box already has its window handle.
+        Dim handle As IntPtr = rtfDiff.Handle
 
         For i = 0 To Line.Count - 1
             For j = 0 To Line(i).Parts.Count - 1

@@ -241,6 +241,7 @@ Partial Class frmImport
         ListViewGroup1.Tag = "RezeptGleichemNamenVorhanden"
         ListViewGroup2.Header = "Neue Rezepte"
         ListViewGroup2.Name = "new"
+        ListViewGroup2.Tag = "NeueRezepte"
         ListViewGroup3.Header = "Bereits identisch vorhanden"
         ListViewGroup3.Name = "identical"
         ListViewGroup3.Tag = "BereitsIdentischVorhanden"

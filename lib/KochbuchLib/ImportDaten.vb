@@ -3,8 +3,8 @@ Imports System.IO.Compression
 
 ''' <summary>
 ''' What the files of one import hold, read into a KochbuchData of its own (with keys of its own),
-''' with the folders where each recipe's pictures lie and the errors of the files that could not be
-''' read. Dispose deletes the unpacked zip files.
+''' and the errors of the files that could not be read. A picture that was found is named by its
+''' full path, so the previews show it. Dispose deletes the unpacked zip files.
 ''' </summary>
 Friend Class ImportDaten
     Implements IDisposable
@@ -21,7 +21,6 @@ Friend Class ImportDaten
     ''' </summary>
     Friend ReadOnly Property RkMmKategorien As Boolean
     Private ReadOnly sonderzeichen As Boolean
-    Private ReadOnly bildOrdner As New Dictionary(Of Integer, String())
     Private ReadOnly tempOrdner As New List(Of String)
 
     Friend Sub New(rkmmKategorien As Boolean, sonderzeichen As Boolean)
@@ -116,9 +115,9 @@ Friend Class ImportDaten
             neu.Key = 0
             neu.Kategorien.Clear()
             neu.Kategorien.UnionWith(r.Kategorien.Where(Function(k) kategorieKeys.ContainsKey(k)).Select(Function(k) kategorieKeys(k)))
+            BilderSuchen(neu, bilder)
             Data.AddRecipe(neu)
             rezeptKeys(r.Key) = neu.Key
-            bildOrdner(neu.Key) = bilder
         Next
         For Each m In menüs
             Dim menü = m.Clone
@@ -182,22 +181,26 @@ Friend Class ImportDaten
         For Each name In kategorien
             If name.Trim.Length > 0 Then rezept.Kategorien.Add(KategorieKey(name.Trim, String.Empty))
         Next
+        If bilderOrdner IsNot Nothing Then BilderSuchen(rezept, {bilderOrdner})
         Data.AddRecipe(rezept)
-        If bilderOrdner IsNot Nothing Then bildOrdner(rezept.Key) = {bilderOrdner}
     End Sub
 
     ''' <summary>
-    ''' The file of the picture of the read recipe, or Nothing when it is not there.
+    ''' Names each picture of the recipe that is found in one of the folders by its full path, the
+    ''' others by their file name only.
     ''' </summary>
-    Friend Function FindeBild(rezeptKey As Integer, bild As String) As String
-        Dim ordner As String() = Nothing
-        If Not bildOrdner.TryGetValue(rezeptKey, ordner) Then Return Nothing
-        For Each o In ordner
-            Dim datei = Path.Combine(o, Path.GetFileName(bild))
-            If File.Exists(datei) Then Return datei
+    Private Shared Sub BilderSuchen(rezept As Rezept, ordner As String())
+        For i = 0 To rezept.Bilder.Count - 1
+            rezept.Bilder(i) = Path.GetFileName(rezept.Bilder(i))
+            For Each o In ordner
+                Dim datei = Path.Combine(o, rezept.Bilder(i))
+                If File.Exists(datei) Then
+                    rezept.Bilder(i) = datei
+                    Exit For
+                End If
+            Next
         Next
-        Return Nothing
-    End Function
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each ordner In tempOrdner

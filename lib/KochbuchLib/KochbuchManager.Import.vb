@@ -107,8 +107,7 @@ Partial Public Class KochbuchManager
             neu.Kategorien.UnionWith(import.Kategorien.Where(Function(k) kategorieKeys.ContainsKey(k)).Select(Function(k) kategorieKeys(k)))
             neu.Bilder.Clear()
             For Each bild In import.Bilder
-                Dim datei = daten.FindeBild(import.Key, bild)
-                If datei IsNot Nothing AndAlso AddPicture(datei, neu.Bilder, -1) >= 0 Then ergebnis.BilderCount += 1
+                If Path.IsPathRooted(bild) AndAlso AddPicture(bild, neu.Bilder, -1) >= 0 Then ergebnis.BilderCount += 1
             Next
             If vorhanden IsNot Nothing AndAlso wahl = IView.ImportConflictOptions.useNew Then
                 neu.Key = vorhanden.Key

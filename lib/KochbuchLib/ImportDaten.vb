@@ -10,7 +10,7 @@ Friend Class ImportDaten
     Implements IDisposable
 
     ''' <summary>
-    ''' The endings of the files a zip file is searched for.
+    ''' The endings of the import files: those read from a zip file and from the command line.
     ''' </summary>
     Friend Shared ReadOnly Endungen As String() = {".rez", ".reze", ".mm", ".rk", ".rip", ".rbk", ".xml", ".mxp", ".zip"}
 

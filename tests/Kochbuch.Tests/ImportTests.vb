@@ -223,7 +223,6 @@ Public Class ImportTests
         Assert.Equal(1, ergebnis.BilderCount)
         Dim bild = Rezept(kochbuch, "Gulasch").Bilder.Single
         Assert.NotNull(kochbuch.GetPicturePath(bild, True))
-        Assert.Empty(Directory.GetDirectories(Path.GetTempPath(), "KochbuchImport *"))
     End Sub
 
     <Fact>

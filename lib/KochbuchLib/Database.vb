@@ -80,6 +80,7 @@ Public Class Database
                 Select Case r.GetString(0)
                     Case "Email" : data.Sync.Email = r.GetString(1)
                     Case "Token" : data.Sync.Token = r.GetString(1)
+                    Case Else : data.SyncWerte(r.GetString(0)) = r.GetString(1)
                 End Select
             Next
         End Using
@@ -106,6 +107,9 @@ Public Class Database
                     Execute(connection, "INSERT INTO Kategorien VALUES (@p0, @p1, @p2, @p3)", data.Kategorien(i).Key, i, data.Kategorien(i).Name, data.Kategorien(i).Beschreibung)
                 Next
                 Execute(connection, "INSERT INTO Sync VALUES ('Email', @p0), ('Token', @p1)", data.Sync.Email, data.Sync.Token)
+                For Each wert In data.SyncWerte
+                    Execute(connection, "INSERT INTO Sync VALUES (@p0, @p1)", wert.Key, wert.Value)
+                Next
                 transaction.Commit()
             End Using
         End Using

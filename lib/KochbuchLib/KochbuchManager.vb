@@ -84,6 +84,7 @@ Partial Public Class KochbuchManager
             End Try
         End If
         Watch()
+        SyncNachLaden()
         Post(Sub() RaiseEvent Reloaded())
         Dim benutzt = geladen.Rezepte.Values.SelectMany(Function(r) r.Bilder).ToList
         Tasks.Task.Run(Sub() FindUnusedPictures(benutzt))
@@ -183,6 +184,7 @@ Partial Public Class KochbuchManager
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopWatching()
+        SyncBeenden()
     End Sub
 
     ''' <summary>
@@ -243,6 +245,7 @@ Partial Public Class KochbuchManager
         If original Is Nothing OrElse original.IsContentEqual(recipe) Then Return
         Dim neu = recipe.Clone
         neu.Modified = True
+        neu.Uid = original.Uid
         Data.Rezepte(neu.Key) = neu
         Data.OnDataChanged(Nothing, {neu.Key}, neu.Bilder.Except(original.Bilder).Union(original.Bilder.Except(neu.Bilder)).ToList)
     End Sub

@@ -211,8 +211,13 @@ Public Class KochbuchServer
     ''' </summary>
     Public Sub OpenLoggedinPage(relativeUrl As String)
         If kochbuch.Data Is Nothing OrElse Not kochbuch.Data.Sync.IsSet Then Return
-        Dim antwort = Anfrage("loginlink", New Dictionary(Of String, Object) From {{"token", kochbuch.Data.Sync.Token}, {"page", relativeUrl}})
-        Process.Start(CStr(antwort("url")))
+        Dim url = CStr(Anfrage("loginlink", New Dictionary(Of String, Object) From {{"token", kochbuch.Data.Sync.Token}, {"page", relativeUrl}})("url"))
+        Try
+            Process.Start(url)
+        Catch ex As Win32Exception
+            ' No browser here: the user gets the link.
+            kochbuch.MainView?.ErrorMessage(KochbuchManager.Übersetzen.Translate("BrowserNichtGeöffnet", url))
+        End Try
     End Sub
 
     ''' <summary>

@@ -93,7 +93,9 @@ Partial Public Class KochbuchData
                 SyncWerte.Remove("Origin:" & uid)
                 If lokal Is Nothing Then Continue For
                 If lokal.Modified Then
-                    lokal.Uid = 0 ' the local changes win: sent again as a new recipe
+                    ' The local changes win: sent again as a new recipe; without an origin it was
+                    ' deleted here and restored, and its upload restores it on the server.
+                    If origin IsNot Nothing Then lokal.Uid = 0
                 Else
                     Rezepte.Remove(lokal.Key)
                 End If

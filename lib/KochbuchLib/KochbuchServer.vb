@@ -215,8 +215,13 @@ Public Class KochbuchServer
         Try
             Process.Start(url)
         Catch ex As Win32Exception
-            ' No browser here: the user gets the link.
-            kochbuch.MainView?.ErrorMessage(KochbuchManager.Übersetzen.Translate("BrowserNichtGeöffnet", url))
+            ' Mono starts no browser for a URL; the desktop's opener is asked, else the user gets
+            ' the link.
+            Try
+                Process.Start("xdg-open", url)
+            Catch
+                kochbuch.MainView?.ErrorMessage(KochbuchManager.Übersetzen.Translate("BrowserNichtGeöffnet", url))
+            End Try
         End Try
     End Sub
 

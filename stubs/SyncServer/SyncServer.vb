@@ -83,15 +83,6 @@ Public Class SyncServer
         End SyncLock
     End Sub
 
-    ''' <summary>
-    ''' The web-account pages handed out so far, as page and code.
-    ''' </summary>
-    Public Function AusgegebeneSeiten() As List(Of String())
-        SyncLock konten
-            Return tickets.Values.ToList
-        End SyncLock
-    End Function
-
     Private Shared Function TageÜbrig(konto As Konto) As Integer
         ' Unpaid, the trial ended the day before the account was opened.
         Dim ende = If(konto.BezahltBis, konto.Registriert.AddDays(-1))

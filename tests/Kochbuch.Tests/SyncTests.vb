@@ -13,6 +13,8 @@ Public Class SyncTests
     Implements IDisposable
 
     Private ReadOnly server As SyncServer
+    Private ReadOnly timers As New List(Of Timer)
+    Private ReadOnly browser As String
     Private ReadOnly serverDatei As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SyncServer.txt")
 
     Public Sub New()
@@ -23,9 +25,25 @@ Public Class SyncTests
         freierPort.Stop()
         server = New SyncServer(ordner, port)
         File.WriteAllText(serverDatei, server.Adresse)
+        ' Pages open in the browser stand-in, which notes them.
+        browser = ordner & "browser.txt"
+        Environment.SetEnvironmentVariable("BROWSER_STANDIN_LOG", browser)
+        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Browser"))
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(stubs) Then Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
+    ''' <summary>
+    ''' The text of the last page opened in the browser stand-in.
+    ''' </summary>
+    Private Function GeöffneteSeite() As String
+        WartenBis(Function() File.Exists(browser))
+        Using client As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
+            Return client.DownloadString(File.ReadAllLines(browser).Last)
+        End Using
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        timers.ForEach(Sub(t) t.Dispose())
         server.Dispose()
         File.Delete(serverDatei)
     End Sub
@@ -48,8 +66,9 @@ Public Class SyncTests
     ''' <summary>
     ''' Runs aktion on the first shown window that passes the test, e.g. a modal dialog or box.
     ''' </summary>
-    Private Shared Sub BeiFenster(test As Func(Of Form, Boolean), aktion As Action(Of Form))
+    Private Sub BeiFenster(test As Func(Of Form, Boolean), aktion As Action(Of Form))
         Dim timer As New Timer With {.Interval = 50}
+        timers.Add(timer)
         Dim ende = Date.Now.AddSeconds(15)
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Visible AndAlso test(o))
@@ -241,12 +260,10 @@ Public Class SyncTests
                 Assert.Equal(DialogResult.Retry, später.DialogResult)
             End Using
             Using bestellen As New frmSyncroExpired(kochbuch.Server)
-                BeiFenster(AddressOf IstMeldung, Sub(m) m.DialogResult = DialogResult.OK) ' no browser here
                 Klicken(bestellen, "cmdBestellen_Click")
                 Assert.Equal(DialogResult.OK, bestellen.DialogResult)
-                Assert.Contains(server.AusgegebeneSeiten, Function(s) s(0) = "/orders/addOrder" AndAlso s(1) = token)
+                Assert.Contains("Kochbuch syncro bestellen", GeöffneteSeite())
             End Using
-            Warten()
             fenster.Close()
         End Using
     End Sub
@@ -464,10 +481,10 @@ Public Class SyncTests
             Dim token = Konto()
             Verbinden(Manager(fenster), token)
             Using sync = SyncFenster(Manager(fenster))
-                BeiFenster(AddressOf IstMeldung, Sub(m) m.DialogResult = DialogResult.OK) ' no browser here
                 Klicken(sync, "cmdBestellen_Click")
-                Assert.Equal({"/orders/addOrder", token}, server.AusgegebeneSeiten.Last)
-                Warten()
+                Dim seite = GeöffneteSeite()
+                Assert.Contains("Kochbuch syncro bestellen", seite)
+                Assert.Contains("Noch 30 Tage aktiv.", seite)
                 sync.Close()
             End Using
             fenster.Close()
@@ -499,14 +516,15 @@ Public Class SyncTests
             Dim kochbuch = Manager(fenster)
             Verbinden(kochbuch, Konto())
             mdlKochbuch.Einstellungen.SyncEnabled = True
-            Dim sync = SyncFenster(kochbuch)
-            BeiFenster(AddressOf IstMeldung, Sub(m) m.DialogResult = DialogResult.Yes)
-            Klicken(sync, "cmdLogout_Click")
-            Assert.False(kochbuch.Data.Sync.IsSet)
-            Assert.False(kochbuch.Server.Enabled)
-            Assert.False(mdlKochbuch.Einstellungen.SyncEnabled)
-            Assert.True(kochbuch.IsSaved)
-            Assert.True(kochbuch.Data.Rezepte.Values.All(Function(r) r.Uid = 0))
+            Using sync = SyncFenster(kochbuch)
+                BeiFenster(AddressOf IstMeldung, Sub(m) m.DialogResult = DialogResult.Yes)
+                Klicken(sync, "cmdLogout_Click")
+                Assert.False(kochbuch.Data.Sync.IsSet)
+                Assert.False(kochbuch.Server.Enabled)
+                Assert.False(mdlKochbuch.Einstellungen.SyncEnabled)
+                Assert.True(kochbuch.IsSaved)
+                Assert.True(kochbuch.Data.Rezepte.Values.All(Function(r) r.Uid = 0))
+            End Using
             fenster.Close()
         End Using
     End Sub

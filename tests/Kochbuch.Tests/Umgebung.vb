@@ -63,6 +63,7 @@ Public Module Umgebung
     Public Function Hauptfenster() As formKochbuch
         Dim fenster As New formKochbuch(mdlKochbuch.Einstellungen)
         fenster.Show()
+        WartenBis(Function() Feld(Of ComboBox)(fenster, "cmbKategorien").Items.Count > 0)
         Warten()
         Return fenster
     End Function

@@ -29,7 +29,7 @@ Public Class frmKategorieNameBearbeiten
 
     Friend ReadOnly Property KategorieName() As String
         Get
-            Return txtName.Text
+            Return txtName.Text.Trim
         End Get
     End Property
 

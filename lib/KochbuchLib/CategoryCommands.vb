@@ -21,6 +21,7 @@ Public MustInherit Class CategoryCommand
 
     Friend Overrides Sub Undo(data As KochbuchData)
         Dim changed = ChangedRecipes(data)
+        Dim keys = data.Kategorien.Select(Function(k) k.Key).Union(kategorienVorher.Select(Function(k) k.Key)).ToList
         data.Kategorien.Liste.Clear()
         data.Kategorien.Liste.AddRange(kategorienVorher)
         For Each k In changed
@@ -28,7 +29,7 @@ Public MustInherit Class CategoryCommand
             r.Kategorien.Clear()
             r.Kategorien.UnionWith(rezeptKategorienVorher(k))
         Next
-        data.OnDataChanged(kategorienVorher.Select(Function(k) k.Key).ToList, changed)
+        data.OnDataChanged(keys, changed)
     End Sub
 
     Private Function ChangedRecipes(data As KochbuchData) As List(Of Integer)
@@ -57,7 +58,7 @@ End Class
 Public Class AddCategory
     Inherits CategoryCommand
     Private ReadOnly kategorie As Kategorie
-    Private ReadOnly onAdded As Action(Of Integer)
+    Private onAdded As Action(Of Integer)
 
     Public Sub New(kategorie As Kategorie, onAdded As Action(Of Integer))
         Me.kategorie = kategorie
@@ -72,7 +73,10 @@ Public Class AddCategory
 
     Friend Overrides Sub Execute(data As KochbuchData)
         MyBase.Execute(data)
+        ' Only the first run answers the window that asked for it; a redo may come after that
+        ' window was closed.
         onAdded?.Invoke(kategorie.Key)
+        onAdded = Nothing
     End Sub
 End Class
 

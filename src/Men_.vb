@@ -382,9 +382,8 @@ Public Class formMenü
                 optLink.Checked = True
             End If
 
-            NichtsÄndern = False
-
         End If
+        NichtsÄndern = False
     End Sub
 
     Private Sub trvRezepte_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvRezepte.AfterSelect
@@ -564,7 +563,7 @@ Public Class formMenü
     End Sub
 
     Private Sub MoveRezeptToMenüPunkt(ByVal rezeptNode As TreeNode, ByVal menüPunktName As String)
-        trvRezepte.Nodes.Remove(rezeptNode)
+        rezeptNode.Remove()
         AddRezeptToMenüPunkt(rezeptNode, menüPunktName)
     End Sub
 

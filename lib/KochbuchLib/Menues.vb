@@ -61,10 +61,11 @@ Public Class Menü
     Public ReadOnly Property Menüpunkte As New List(Of Menüpunkt)
 
     ''' <summary>
-    ''' Adds the entry to the course of that name, which is created at the end when missing.
+    ''' Adds the entry to the course of that name (any case, as the menu window finds its course
+    ''' nodes), which is created at the end when missing.
     ''' </summary>
     Public Sub AddRezeptToMenüPunkt(menüRezept As MenüRezept, menüPunktName As String)
-        Dim punkt = Menüpunkte.Find(Function(p) p.Name = menüPunktName)
+        Dim punkt = Menüpunkte.Find(Function(p) String.Equals(p.Name, menüPunktName, StringComparison.InvariantCultureIgnoreCase))
         If punkt Is Nothing Then
             punkt = New Menüpunkt With {.Name = menüPunktName}
             Menüpunkte.Add(punkt)
@@ -73,14 +74,11 @@ Public Class Menü
     End Sub
 
     ''' <summary>
-    ''' Moves the entry to another course; a course left empty is removed.
+    ''' Moves the entry to another course; a course left empty stays, as its node in the menu
+    ''' window does.
     ''' </summary>
     Public Sub MoveRezeptToMenüPunkt(menüRezept As MenüRezept, alterMenüPunktName As String, neuerMenüPunktName As String)
-        Dim alt = Menüpunkte.Find(Function(p) p.Name = alterMenüPunktName)
-        If alt IsNot Nothing Then
-            alt.Rezepte.Remove(menüRezept)
-            If alt.Rezepte.Count = 0 Then Menüpunkte.Remove(alt)
-        End If
+        Menüpunkte.Find(Function(p) p.Name = alterMenüPunktName)?.Rezepte.Remove(menüRezept)
         AddRezeptToMenüPunkt(menüRezept, neuerMenüPunktName)
     End Sub
 

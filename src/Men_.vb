@@ -813,7 +813,7 @@ Public Class formMenü
         End If
     End Sub
     Private Sub trvRezepte_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles trvRezepte.DragEnter
-        If lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) Then
+        If Not schreibgeschützt AndAlso lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) Then
             e.Effect = DragDropEffects.Link
         End If
     End Sub
@@ -858,7 +858,7 @@ Public Class formMenü
     End Sub
     Private Sub pnlRezept_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles pnlRezept.DragEnter
         ' Exactly one key is accepted, because the panel relinks only the selected entry.
-        If lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) AndAlso GetDropKeys(e.Data).Length = 1 Then
+        If Not schreibgeschützt AndAlso lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) AndAlso GetDropKeys(e.Data).Length = 1 Then
             e.Effect = DragDropEffects.Link
         End If
     End Sub

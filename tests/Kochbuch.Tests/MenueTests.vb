@@ -299,6 +299,9 @@ Public Class MenueTests
         Assert.False(Feld(Of Button)(dialog, "cmdRezeptHinzufügen").Enabled)
         Assert.False(Feld(Of Button)(dialog, "cmdMenüEntfernen").Enabled)
         Assert.False(BaumVon(dialog).LabelEdit)
+        Dim ziehen As New DragEventArgs(New DataObject({gulasch.Key}), 0, 0, 0, DragDropEffects.Link, DragDropEffects.None)
+        Aufrufen(dialog, "trvRezepte_DragEnter", dialog, ziehen)
+        Assert.Equal(DragDropEffects.None, ziehen.Effect)
         Dim vorher = km.Data.Menüs
         Feld(Of TextBox)(dialog, "txtBeschreibung").Text = "anders"
         Klicken(dialog, "txtBeschreibung_Validated")

@@ -71,12 +71,17 @@ Public Class Suchen
         Return ergebnisse
     End Function
 
+    ''' <summary>
+    ''' Counts the places of wort in text, ignoring case letter by letter as the highlighting
+    ''' (Regex with IgnoreCase) does; a culture comparison would find "Kloss" in "Kloß" with
+    ''' another length and run past the end.
+    ''' </summary>
     Private Shared Function Zähle(text As String, wort As String) As Integer
         Dim anzahl = 0
-        Dim index = If(text, String.Empty).IndexOf(wort, StringComparison.CurrentCultureIgnoreCase)
+        Dim index = If(text, String.Empty).IndexOf(wort, StringComparison.OrdinalIgnoreCase)
         While index >= 0
             anzahl += 1
-            index = text.IndexOf(wort, index + wort.Length, StringComparison.CurrentCultureIgnoreCase)
+            index = text.IndexOf(wort, index + wort.Length, StringComparison.OrdinalIgnoreCase)
         End While
         Return anzahl
     End Function
@@ -95,8 +100,12 @@ Public Class Suchen
         Return True
     End Function
 
+    ''' <summary>
+    ''' An empty time counts as none (0 minutes), as in the recipe view; an unreadable one never
+    ''' passes a limit.
+    ''' </summary>
     Private Shared Function ZeitPasst(zeit As String, maxSekunden As Integer) As Boolean
-        Dim minuten = ModelHelper.ZeitAuslesen(zeit, -1, String.Empty)
+        Dim minuten = If(String.IsNullOrWhiteSpace(zeit), 0, ModelHelper.ZeitAuslesen(zeit, -1, String.Empty))
         Return minuten >= 0 AndAlso minuten * 60 <= maxSekunden
     End Function
 

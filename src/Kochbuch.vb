@@ -391,7 +391,7 @@ Partial Public Class formKochbuch
 
     Private Sub lstQuicksearch_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstQuicksearch.SelectedIndexChanged
         If lstQuicksearch.SelectedItem IsNot Nothing Then
-            RezeptMarkieren(DirectCast(lstQuicksearch.SelectedItem, SuchErgebnis).Rezept.Key, mnuSuchenText.Text)
+            RezeptMarkieren(DirectCast(lstQuicksearch.SelectedItem, SuchErgebnis).Rezept.Key, System.Text.RegularExpressions.Regex.Escape(mnuSuchenText.Text))
         End If
     End Sub
     Private Sub lstQuicksearch_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstQuicksearch.DoubleClick

@@ -137,6 +137,19 @@ Public Class SuchenTests
     End Sub
 
     <Fact>
+    Public Sub Schnellsuche_KlammerImTextWirdWörtlichMarkiert()
+        Dim kochbuch As KochbuchManager = Nothing
+        Using fenster = Hauptfenster(kochbuch)
+            kochbuch.ExecuteCommand(New AddRezepte(New List(Of Rezept) From {New Rezept With {.Name = "Chili", .Zutaten = "1 Dose (400 g) Bohnen"}}, Nothing))
+            Feld(Of ToolStripTextBoxHint)(fenster, "mnuSuchenText").Text = "(400"
+            Warten()
+            Feld(Of ListBox)(fenster, "lstQuicksearch").SelectedIndex = 0
+            Assert.Equal("(400", Markiert(fenster, "txtZutaten"))
+            fenster.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J74_FilterSortierungUndAnzahlImSuchfenster()
         Dim kochbuch As KochbuchManager = Nothing
         Using fenster = Hauptfenster(kochbuch)

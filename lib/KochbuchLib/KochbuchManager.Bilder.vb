@@ -4,18 +4,31 @@ Imports System.Threading
 Partial Public Class KochbuchManager
 
 #Region "Bilder"
+    ''' <summary>Pictures whose thumbnail is being made (only touched on the UI thread).</summary>
+    Private ReadOnly thumbsInArbeit As New HashSet(Of String)
+
     ''' <summary>
-    ''' Copies the file into the picture folder under a name no other picture has and puts that name
-    ''' into the list at index (-1 appends). Returns the index, or -1 when the file can't be copied.
+    ''' Copies the file into the picture folder under a name no other picture has (no picture, no
+    ''' thumbnail, no entry of the list) and puts that name into the list at index (-1 appends). A
+    ''' file of the picture folder that the list holds already is not added again: its index is
+    ''' returned. Returns -1 when the file is no picture file or can't be copied.
     ''' </summary>
     Public Function AddPicture(datei As String, bilder As List(Of String), index As Integer) As Integer
+        Select Case Path.GetExtension(datei).ToLowerInvariant()
+            Case ".jpg", ".jpeg", ".gif", ".png", ".bmp", ".wmf", ".ico"
+            Case Else
+                Return -1
+        End Select
         Try
             Directory.CreateDirectory(bilderPfad)
             Dim name = Path.GetFileName(datei)
             Dim ziel = Path.Combine(bilderPfad, name)
-            If Not String.Equals(Path.GetFullPath(datei), Path.GetFullPath(ziel), StringComparison.OrdinalIgnoreCase) Then
+            If String.Equals(Path.GetFullPath(datei), Path.GetFullPath(ziel), StringComparison.OrdinalIgnoreCase) Then
+                If bilder.Contains(name) Then Return bilder.IndexOf(name)
+            Else
                 Dim nummer = 1
-                While File.Exists(ziel)
+                ' A thumbnail left by a deleted picture would be shown for the new one.
+                While File.Exists(ziel) OrElse File.Exists(Path.Combine(thumbPfad, name)) OrElse bilder.Contains(name)
                     nummer += 1
                     name = Path.GetFileNameWithoutExtension(datei) & " (" & nummer & ")" & Path.GetExtension(datei)
                     ziel = Path.Combine(bilderPfad, name)
@@ -39,7 +52,10 @@ Partial Public Class KochbuchManager
         If Not File.Exists(bild) Then Return Nothing
         If bigPicture Then Return bild
         Dim thumb = Path.Combine(thumbPfad, bildName)
+        ' A thumbnail being made is neither read half written nor made twice.
+        If thumbsInArbeit.Contains(bildName) Then Return bild
         If File.Exists(thumb) Then Return thumb
+        thumbsInArbeit.Add(bildName)
         Tasks.Task.Run(Sub()
                            Dim success = False
                            Try
@@ -50,7 +66,10 @@ Partial Public Class KochbuchManager
                                success = True
                            Catch
                            End Try
-                           Post(Sub() RaiseEvent NewPictureAvailable(bildName, success))
+                           Post(Sub()
+                                    thumbsInArbeit.Remove(bildName)
+                                    RaiseEvent NewPictureAvailable(bildName, success)
+                                End Sub)
                        End Sub)
         Return bild
     End Function

@@ -277,7 +277,7 @@ Public Class frmBilderÜbersicht
 
     Private Sub BildLöschenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BildLöschenToolStripMenuItem.Click
         ' Only removes the box from the view; bBilder changes when the form closes.
-        flpBilder.Controls.Remove(flpBilder.GetChildAtPoint(flpBilder.PointToClient(New Point(cmsBild.Left, cmsBild.Top))))
+        flpBilder.Controls.Remove(cmsBild.SourceControl)
     End Sub
 
     Private Sub cmdZurücksetzen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdZurücksetzen.Click

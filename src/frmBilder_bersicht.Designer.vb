@@ -45,6 +45,7 @@ Partial Class frmBilderÜbersicht
         Me.flpBilder.AllowDrop = True
         Me.flpBilder.AutoSize = True
         Me.flpBilder.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.flpBilder.Dock = System.Windows.Forms.DockStyle.Top
         Me.flpBilder.Location = New System.Drawing.Point(0, 0)
         Me.flpBilder.Name = "flpBilder"
         Me.flpBilder.Size = New System.Drawing.Size(0, 0)

@@ -36,8 +36,8 @@ Public Class DruckenView
 
             myActPaperSizeIndex = Einstellungen.DruckenPaperSize
             ' -1 means no saved paper size; if no size of this printer has the saved RawKind, the
-            ' default stays.
-            If myActPaperSizeIndex > -1 Then
+            ' default stays. 0 (Custom) names no size of its own (Mono gives it to most sizes).
+            If myActPaperSizeIndex > 0 Then
                 For Each MyPaperSize As PaperSize In DruckDokument.PrinterSettings.PaperSizes
                     If MyPaperSize.RawKind = myActPaperSizeIndex Then
                         DruckDokument.DefaultPageSettings.PaperSize = MyPaperSize

@@ -104,7 +104,8 @@ Public Class frmDrucken
             ' Each minimum margin is the distance from the paper edge to the printable area. For
             ' example, with a paper width of 827 and a printable right edge of 802, the right
             ' minimum is 25.
-            druck.DruckSeiteEinstellung.MinMargins = New Margins(CInt(prntArea.Left), CInt(MyPaperSize.Width - prntArea.Right), CInt(prntArea.Top), CInt(MyPaperSize.Height - prntArea.Bottom))
+            ' An empty printable area (Mono under CUPS reports none) gives no minimum margins.
+            If Not prntArea.IsEmpty Then druck.DruckSeiteEinstellung.MinMargins = New Margins(CInt(prntArea.Left), CInt(MyPaperSize.Width - prntArea.Right), CInt(prntArea.Top), CInt(MyPaperSize.Height - prntArea.Bottom))
         End With
     End Sub
 
@@ -217,7 +218,7 @@ Public Class frmDrucken
         With druck.DruckDokument.PrinterSettings
             Dim prntArea As RectangleF = .DefaultPageSettings.PrintableArea
             Dim MyPaperSize As PaperSize = .DefaultPageSettings.PaperSize
-            druck.DruckSeiteEinstellung.MinMargins = New Margins(CInt(prntArea.Left), CInt(MyPaperSize.Width - prntArea.Right), CInt(prntArea.Top), CInt(MyPaperSize.Height - prntArea.Bottom))
+            If Not prntArea.IsEmpty Then druck.DruckSeiteEinstellung.MinMargins = New Margins(CInt(prntArea.Left), CInt(MyPaperSize.Width - prntArea.Right), CInt(prntArea.Top), CInt(MyPaperSize.Height - prntArea.Bottom))
             ' MinMargins is set just before the dialog opens, so the page setup cannot offer
             ' margins outside the printable area. Settings are only stored when the user confirms
             ' with OK.

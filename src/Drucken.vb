@@ -22,8 +22,8 @@ Public Class Drucken
     Private zustandRezept As DruckZustand = DruckZustand.Keiner
     Private druckenHatBegonnen As Boolean = False
 
-    Private ReadOnly textFont As Drawing.Font
-    Private ReadOnly überschriftFont As Drawing.Font
+    Private textFont As Drawing.Font
+    Private überschriftFont As Drawing.Font
     Private ReadOnly stringFormat As Drawing.StringFormat
     Private linienHöhe As Single
 
@@ -75,6 +75,7 @@ Public Class Drucken
             e.Cancel = True
         End If
         druckIndex = -1
+        seitenNummer = 0
     End Sub
 
     ''' <summary>
@@ -83,8 +84,20 @@ Public Class Drucken
     ''' on the next.
     ''' </summary>
     Private Sub pd_PrintPage(sender As Object, e As PrintPageEventArgs)
+        ' Mono's libgdiplus places text on a printer page in points, but lines and pictures in
+        ' hundredths of an inch. In points scaled to hundredths of an inch, with the fonts enlarged
+        ' to match, both agree. Mono keeps the page's Graphics from page to page.
+        Dim monoDrucker As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not pd.PrintController.IsPreview
+        If monoDrucker AndAlso e.Graphics.PageUnit = GraphicsUnit.Display Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.ScaleTransform(0.72!, 0.72!)
+        End If
         If druckenHatBegonnen = False Then
             druckenHatBegonnen = True
+            If monoDrucker Then
+                textFont = New Drawing.Font(textFont.FontFamily, textFont.Size / 0.72!, textFont.Style)
+                überschriftFont = New Drawing.Font(überschriftFont.FontFamily, überschriftFont.Size / 0.72!, überschriftFont.Style)
+            End If
             ' Measured once with the first page's printer Graphics. The tab stop is the width
             ' of sixteen "n" divided by 2.1.
             stringFormat.SetTabStops(0, New Single() {e.Graphics.MeasureString(New String("n"c, 16), textFont).Width / 2.1!})
@@ -294,7 +307,7 @@ Public Class Drucken
                     End If
 
                     If mdlKochbuch.Einstellungen.DruckenZubereitung AndAlso tmpVerweis.Zubereitung.Trim().Length > 0 Then
-                        If tmpVerweis.Zutaten.Length > 0 Then
+                        If mdlKochbuch.Einstellungen.DruckenZutaten AndAlso tmpVerweis.Zutaten.Length > 0 Then
                             PositionY += linienHöhe
                             If mdlKochbuch.Einstellungen.DruckenTrennstrich Then
                                 ' The separator sits half a line above the preparation and

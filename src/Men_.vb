@@ -382,9 +382,8 @@ Public Class formMenü
                 optLink.Checked = True
             End If
 
-            NichtsÄndern = False
-
         End If
+        NichtsÄndern = False
     End Sub
 
     Private Sub trvRezepte_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvRezepte.AfterSelect
@@ -564,7 +563,7 @@ Public Class formMenü
     End Sub
 
     Private Sub MoveRezeptToMenüPunkt(ByVal rezeptNode As TreeNode, ByVal menüPunktName As String)
-        trvRezepte.Nodes.Remove(rezeptNode)
+        rezeptNode.Remove()
         AddRezeptToMenüPunkt(rezeptNode, menüPunktName)
     End Sub
 
@@ -814,7 +813,7 @@ Public Class formMenü
         End If
     End Sub
     Private Sub trvRezepte_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles trvRezepte.DragEnter
-        If lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) Then
+        If Not schreibgeschützt AndAlso lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) Then
             e.Effect = DragDropEffects.Link
         End If
     End Sub
@@ -859,7 +858,7 @@ Public Class formMenü
     End Sub
     Private Sub pnlRezept_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles pnlRezept.DragEnter
         ' Exactly one key is accepted, because the panel relinks only the selected entry.
-        If lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) AndAlso GetDropKeys(e.Data).Length = 1 Then
+        If Not schreibgeschützt AndAlso lstMenüs.SelectedIndex > -1 AndAlso IsDropKeysData(e.Data) AndAlso GetDropKeys(e.Data).Length = 1 Then
             e.Effect = DragDropEffects.Link
         End If
     End Sub

@@ -18,6 +18,7 @@ Public Module Umgebung
 
     Public Function Starten(Optional sprache As String = "German") As String
         Dim ordner = NeuerOrdner()
+        Threading.SynchronizationContext.SetSynchronizationContext(New TestKontext())
         mdlKochbuch.Portable = True
         mdlKochbuch.UpdateEnabled = True
         mdlKochbuch.Speicherung = ordner
@@ -95,3 +96,30 @@ Public Module Umgebung
         Aufrufen(objekt, handler, objekt, EventArgs.Empty)
     End Sub
 End Module
+
+''' <summary>
+''' As on the program's UI thread: what the libraries post arrives through this thread's message
+''' loop (Warten, or a modal dialog's loop), through a control of its own for each test.
+''' </summary>
+Friend NotInheritable Class TestKontext
+    Inherits Threading.SynchronizationContext
+
+    Private ReadOnly ziel As New Control()
+
+    Public Sub New()
+        ziel.CreateControl()
+        ziel.Handle.ToInt64()
+    End Sub
+
+    Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+        ziel.BeginInvoke(d, state)
+    End Sub
+
+    Public Overrides Sub Send(d As Threading.SendOrPostCallback, state As Object)
+        ziel.Invoke(d, state)
+    End Sub
+
+    Public Overrides Function CreateCopy() As Threading.SynchronizationContext
+        Return Me
+    End Function
+End Class

@@ -36,7 +36,7 @@ Public Class SyncTests
     ''' The text of the last page opened in the browser stand-in.
     ''' </summary>
     Private Function GeöffneteSeite() As String
-        WartenBis(Function() File.Exists(browser))
+        WartenBis(Function() File.Exists(browser) AndAlso File.ReadAllLines(browser).Length > 0)
         Using client As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
             Return client.DownloadString(File.ReadAllLines(browser).Last)
         End Using

@@ -24,6 +24,7 @@ Public Module Umgebung
         mdlKochbuch.Speicherung = ordner
         mdlKochbuch.Einstellungen = New clsEinstellungen(ordner, ordner)
         mdlKochbuch.Einstellungen.Intro = False
+        mdlKochbuch.Einstellungen.AutoUpdate = False
         mdlKochbuch.Übersetzen = New Translation(Path.Combine(ordner, "Sprachen"), ValdaVio.Kochbuch.My.Resources.Resources.English)
         ValdaVio.KochbuchLib.KochbuchManager.Übersetzen = mdlKochbuch.Übersetzen
         mdlKochbuch.Übersetzen.AddLanguage("German", "Deutsch", ValdaVio.Kochbuch.My.Resources.Resources.German)

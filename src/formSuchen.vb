@@ -376,27 +376,20 @@ Friend NotInheritable Class ListViewItemComparerSuchen
 
     Private ReadOnly column As Integer
     Private ReadOnly m_SortOrder As SortOrder
+    Private ReadOnly textComparer As ListViewItemComparerImport
 
     Public Sub New(ByVal column As Integer, ByVal order As SortOrder)
         Me.column = column
         Me.m_SortOrder = order
+        textComparer = New ListViewItemComparerImport(column, order)
     End Sub
 
     ''' <summary>
     ''' Column 1 holds the relevance, compared as the number in its Tag; column 0 compares as text.
     ''' </summary>
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-        Dim item1, item2 As ListViewItem
-        If m_SortOrder = SortOrder.Descending Then
-            item2 = CType(x, ListViewItem)
-            item1 = CType(y, ListViewItem)
-        Else
-            item1 = CType(x, ListViewItem)
-            item2 = CType(y, ListViewItem)
-        End If
-        If column = 1 Then
-            Return CInt(item1.SubItems(1).Tag).CompareTo(CInt(item2.SubItems(1).Tag))
-        End If
-        Return String.Compare(item1.SubItems(column).Text, item2.SubItems(column).Text)
+        If column <> 1 Then Return textComparer.Compare(x, y)
+        Dim result = CInt(CType(x, ListViewItem).SubItems(1).Tag).CompareTo(CInt(CType(y, ListViewItem).SubItems(1).Tag))
+        Return If(m_SortOrder = SortOrder.Descending, -result, result)
     End Function
 End Class

@@ -107,7 +107,7 @@ End Class
 ''' </summary>
 Public Class AddRezepte
     Inherits KochbuchCommand
-    Private ReadOnly rezepte As List(Of Rezept)
+    Protected rezepte As List(Of Rezept)
     Private ReadOnly onAdded As Action(Of ICollection(Of Integer))
 
     Public Sub New(rezepte As List(Of Rezept), onAdded As Action(Of ICollection(Of Integer)))
@@ -164,22 +164,24 @@ Public Class RemoveRecipes
     End Sub
 End Class
 
+''' <summary>
+''' Adds a copy of each recipe, named "Kopie von ..."; the copies are made once, so Redo adds the
+''' same ones again.
+''' </summary>
 Public Class DuplicateRecipe
-    Inherits KochbuchCommand
+    Inherits AddRezepte
     Private ReadOnly recipeKeys As List(Of Integer)
-    Private ReadOnly onDuplicated As Action(Of ICollection(Of Integer))
-    Private copies As List(Of Rezept)
 
     Public Sub New(recipeKeys As List(Of Integer), onDuplicated As Action(Of ICollection(Of Integer)))
+        MyBase.New(Nothing, onDuplicated)
         Me.recipeKeys = recipeKeys
-        Me.onDuplicated = onDuplicated
     End Sub
 
     Friend Overrides ReadOnly Property Tag As String = "RezeptDuplizieren"
 
     Friend Overrides Sub Execute(data As KochbuchData)
-        If copies Is Nothing Then
-            copies = New List(Of Rezept)
+        If rezepte Is Nothing Then
+            rezepte = New List(Of Rezept)
             For Each k In recipeKeys
                 Dim original = data.FindRezeptByKey(k)
                 If original Is Nothing Then Continue For
@@ -188,22 +190,10 @@ Public Class DuplicateRecipe
                 copy.Uid = 0
                 copy.Modified = True
                 copy.Name = KochbuchManager.Übersetzen.Translate("KopieVon", original.Name)
-                copies.Add(copy)
+                rezepte.Add(copy)
             Next
         End If
-        For Each c In copies
-            data.AddRecipe(c)
-        Next
-        Dim keys = copies.Select(Function(c) c.Key).ToList
-        data.OnDataChanged(Nothing, keys)
-        onDuplicated?.Invoke(keys)
-    End Sub
-
-    Friend Overrides Sub Undo(data As KochbuchData)
-        For Each c In copies
-            data.Rezepte.Remove(c.Key)
-        Next
-        data.OnDataChanged(Nothing, copies.Select(Function(c) c.Key).ToList)
+        MyBase.Execute(data)
     End Sub
 End Class
 

@@ -323,7 +323,7 @@ Partial Public Class formKochbuch
     End Sub
 
     Private Sub ReleasenotesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReleasenotesToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("https://www.rezeptseite.example/xx/kochbuch/releasenotes")
+        OpenWithShell("https://www.rezeptseite.example/xx/kochbuch/releasenotes")
     End Sub
 
     Private Sub frmKochbuch_Move(sender As Object, e As EventArgs) Handles MyBase.Move

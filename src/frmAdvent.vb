@@ -90,7 +90,7 @@ Public Class frmAdvent
         If Not e.Url.Host = "www.infoseite.example" Then
             e.Cancel = True
             If e.Url.Scheme = Uri.UriSchemeHttp OrElse e.Url.Scheme = Uri.UriSchemeHttps OrElse e.Url.Scheme = Uri.UriSchemeMailto Then
-                Process.Start(e.Url.AbsoluteUri)
+                OpenWithShell(e.Url.AbsoluteUri)
             End If
         End If
     End Sub

@@ -26,11 +26,11 @@ Public NotInheritable Class frmInfo
 
     Private Sub lblMail_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblMail.LinkClicked
         ' Address also appears in lblMail's Text and Tag; change all together.
-        Process.Start("mailto:kochbuch@rezepte-seite.example")
+        OpenWithShell("mailto:kochbuch@rezepte-seite.example")
     End Sub
 
     Private Sub lblHomepage_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblHomepage.LinkClicked
-        Process.Start("https://www.rezepte-seite.example/xx/kochbuch/")
+        OpenWithShell("https://www.rezepte-seite.example/xx/kochbuch/")
     End Sub
 
     Private Sub cmdSpenden_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSpenden.Click
@@ -41,6 +41,6 @@ Public NotInheritable Class frmInfo
     End Sub
 
     Private Sub lnkÜbersetzen_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkÜbersetzen.LinkClicked
-        Process.Start("https://www.rezepte-seite.example/xx/translation/")
+        OpenWithShell("https://www.rezepte-seite.example/xx/translation/")
     End Sub
 End Class

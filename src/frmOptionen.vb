@@ -78,7 +78,7 @@ Public Class frmOptionen
     End Sub
 
     Private Sub cmdSpeicherung_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSpeicherung.Click
-        Process.Start(IO.Path.GetFullPath(Speicherung))
+        OpenWithShell(IO.Path.GetFullPath(Speicherung))
     End Sub
 
     Private Sub trbSchriftgröße_Scroll(ByVal sender As Object, ByVal e As EventArgs) Handles trbSchriftgröße.Scroll
@@ -114,6 +114,6 @@ Public Class frmOptionen
     End Sub
 
     Private Sub lnkÜbersetzen_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkÜbersetzen.LinkClicked
-        Process.Start("https://www.translate-help.example/xx/translation/")
+        OpenWithShell("https://www.translate-help.example/xx/translation/")
     End Sub
 End Class

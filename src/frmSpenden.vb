@@ -16,6 +16,6 @@ Public Class frmSpenden
     End Sub
 
     Private Sub lnkPayPal_LinkClicked(sender As System.Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPayPal.LinkClicked
-        Process.Start("https://www.spendenseite.example/spenden/kochbuch")
+        OpenWithShell("https://www.spendenseite.example/spenden/kochbuch")
     End Sub
 End Class

@@ -275,7 +275,7 @@ Public Class frmSync
     End Sub
 
     Private Sub lnkAGB_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkAGB.LinkClicked
-        Process.Start("https://www.rezeptsync.example/de/agb")
+        OpenWithShell("https://www.rezeptsync.example/de/agb")
     End Sub
 
     Private Sub cmdBestellen_Click(sender As Object, e As EventArgs) Handles cmdBestellen.Click
@@ -283,7 +283,7 @@ Public Class frmSync
     End Sub
 
     Private Sub lblWebsiteInfo_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lblWebsiteInfo.LinkClicked
-        Process.Start("https://www.rezeptsync.example/xx/kochbuch/syncro")
+        OpenWithShell("https://www.rezeptsync.example/xx/kochbuch/syncro")
     End Sub
 
     Private Sub txtEmail_TextChanged(sender As Object, e As EventArgs) Handles txtNewEmail.TextChanged

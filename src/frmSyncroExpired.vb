@@ -16,7 +16,7 @@ Public Class frmSyncroExpired
     End Sub
 
     Private Sub lblWebsiteInfo_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblWebsiteInfo.LinkClicked
-        Process.Start("https://www.anbieter.example/xx/kochbuch/syncro")
+        OpenWithShell("https://www.anbieter.example/xx/kochbuch/syncro")
     End Sub
 
     Private Sub cmdBestellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBestellen.Click

@@ -194,4 +194,16 @@ Module mdlKochbuch
         Next
         Return Normalized
     End Function
+
+    ''' <summary>
+    ''' Opens a web or mail address or a folder with the system's handler. Mono starts no handler for
+    ''' these itself, so there they go to the desktop's opener.
+    ''' </summary>
+    Friend Sub OpenWithShell(ByVal Target As String)
+        If UpdateLib.Update.IsRunningOnMono() Then
+            Process.Start("xdg-open", """" & Target & """")
+        Else
+            Process.Start(Target)
+        End If
+    End Sub
 End Module

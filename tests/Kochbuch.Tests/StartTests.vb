@@ -94,4 +94,21 @@ Public Class StartTests
             fenster.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J43_J44_J45_J46_J47_J106_SeitenMailUndOrdnerGehenAnDenBrowser()
+        Dim ordner = Starten()
+        Dim log = BrowserStandIn(ordner)
+        Using fenster = Hauptfenster(), info As New frmInfo, spenden As New frmSpenden, optionen As New frmOptionen(mdlKochbuch.Einstellungen)
+            Assert.Equal("Version 4.0.0.0", Feld(Of Label)(info, "LabelVersion").Text)
+            Assert.Equal("https://www.rezeptseite.example/xx/kochbuch/releasenotes", Öffnet(log, Sub() Klicken(fenster, "ReleasenotesToolStripMenuItem_Click")))
+            Assert.Equal("https://www.spendenseite.example/spenden/kochbuch", Öffnet(log, Sub() Aufrufen(spenden, "lnkPayPal_LinkClicked", spenden, Nothing)))
+            Assert.Equal("mailto:kochbuch@rezepte-seite.example", Öffnet(log, Sub() Aufrufen(info, "lblMail_LinkClicked", info, Nothing)))
+            Assert.Equal("https://www.rezepte-seite.example/xx/kochbuch/", Öffnet(log, Sub() Aufrufen(info, "lblHomepage_LinkClicked", info, Nothing)))
+            Assert.Equal("https://www.rezepte-seite.example/xx/translation/", Öffnet(log, Sub() Aufrufen(info, "lnkÜbersetzen_LinkClicked", info, Nothing)))
+            Assert.Equal("https://www.translate-help.example/xx/translation/", Öffnet(log, Sub() Aufrufen(optionen, "lnkÜbersetzen_LinkClicked", optionen, Nothing)))
+            Assert.Equal(ordner, Öffnet(log, Sub() Klicken(optionen, "cmdSpeicherung_Click")))
+            fenster.Close()
+        End Using
+    End Sub
 End Class

@@ -26,19 +26,15 @@ Public Class SyncTests
         server = New SyncServer(ordner, port)
         File.WriteAllText(serverDatei, server.Adresse)
         ' Pages open in the browser stand-in, which notes them.
-        browser = ordner & "browser.txt"
-        Environment.SetEnvironmentVariable("BROWSER_STANDIN_LOG", browser)
-        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Browser"))
-        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(stubs) Then Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
+        browser = BrowserStandIn(ordner)
     End Sub
 
     ''' <summary>
-    ''' The text of the last page opened in the browser stand-in.
+    ''' The text of the page that the action opens in the browser stand-in.
     ''' </summary>
-    Private Function GeöffneteSeite() As String
-        WartenBis(Function() File.Exists(browser) AndAlso File.ReadAllLines(browser).Length > 0)
+    Private Function GeöffneteSeite(aktion As Action) As String
         Using client As New Net.WebClient With {.Encoding = Text.Encoding.UTF8}
-            Return client.DownloadString(File.ReadAllLines(browser).Last)
+            Return client.DownloadString(Öffnet(browser, aktion))
         End Using
     End Function
 
@@ -165,15 +161,19 @@ Public Class SyncTests
 #End Region
 
     <Fact>
-    Public Sub J23_DateiSynchronisierenZeigtStartseite()
+    Public Sub J23_J101_DateiSynchronisierenZeigtStartseiteMitIhrenLinks()
         Using fenster = Hauptfenster()
             Dim gesehen = False
+            Dim seiten As New List(Of String)
             BeiFenster(Function(f) TypeOf f Is frmSync, Sub(f)
                                                             gesehen = Feld(Of Panel)(f, "pnlStart").Visible
+                                                            seiten.Add(Öffnet(browser, Sub() Aufrufen(f, "lblWebsiteInfo_LinkClicked", f, Nothing)))
+                                                            seiten.Add(Öffnet(browser, Sub() Aufrufen(f, "lnkAGB_LinkClicked", f, Nothing)))
                                                             f.Close()
                                                         End Sub)
             Klicken(fenster, "mnuDateiSynchronisieren_Click")
             Assert.True(gesehen)
+            Assert.Equal({"https://www.rezeptsync.example/xx/kochbuch/syncro", "https://www.rezeptsync.example/de/agb"}, seiten)
             fenster.Close()
         End Using
     End Sub
@@ -256,13 +256,13 @@ Public Class SyncTests
             Assert.True(mdlKochbuch.Einstellungen.SyncLetzterAbgelaufenHinweis > Date.Now.AddMinutes(-1))
 
             Using später As New frmSyncroExpired(kochbuch.Server)
+                Assert.Equal("https://www.anbieter.example/xx/kochbuch/syncro", Öffnet(browser, Sub() Aufrufen(später, "lblWebsiteInfo_LinkClicked", später, Nothing)))
                 Klicken(später, "cmdErinnern_Click")
                 Assert.Equal(DialogResult.Retry, später.DialogResult)
             End Using
             Using bestellen As New frmSyncroExpired(kochbuch.Server)
-                Klicken(bestellen, "cmdBestellen_Click")
+                Assert.Contains("Kochbuch syncro bestellen", GeöffneteSeite(Sub() Klicken(bestellen, "cmdBestellen_Click")))
                 Assert.Equal(DialogResult.OK, bestellen.DialogResult)
-                Assert.Contains("Kochbuch syncro bestellen", GeöffneteSeite())
             End Using
             fenster.Close()
         End Using
@@ -481,8 +481,7 @@ Public Class SyncTests
             Dim token = Konto()
             Verbinden(Manager(fenster), token)
             Using sync = SyncFenster(Manager(fenster))
-                Klicken(sync, "cmdBestellen_Click")
-                Dim seite = GeöffneteSeite()
+                Dim seite = GeöffneteSeite(Sub() Klicken(sync, "cmdBestellen_Click"))
                 Assert.Contains("Kochbuch syncro bestellen", seite)
                 Assert.Contains("Noch 30 Tage aktiv.", seite)
                 sync.Close()

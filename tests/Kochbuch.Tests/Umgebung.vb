@@ -36,6 +36,28 @@ Public Module Umgebung
     End Function
 
     ''' <summary>
+    ''' Puts the browser stand-in (stubs/Browser) first on PATH; it notes each address it is given in
+    ''' the file returned.
+    ''' </summary>
+    Public Function BrowserStandIn(ordner As String) As String
+        Dim log = ordner & "browser.txt"
+        Environment.SetEnvironmentVariable("BROWSER_STANDIN_LOG", log)
+        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/Browser"))
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(stubs) Then Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Return log
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and returns the address that it handed to the browser stand-in.
+    ''' </summary>
+    Public Function Öffnet(log As String, aktion As Action) As String
+        Dim vorher = If(File.Exists(log), File.ReadAllLines(log).Length, 0)
+        aktion()
+        WartenBis(Function() File.Exists(log) AndAlso File.ReadAllLines(log).Length > vorher)
+        Return File.ReadAllLines(log).Last
+    End Function
+
+    ''' <summary>
     ''' Lets posted events and timers run, as the message loop would.
     ''' </summary>
     Public Sub Warten(Optional millisekunden As Integer = 300)

@@ -87,7 +87,7 @@ Public Class Drucken
         ' Mono's libgdiplus places text on a printer page in points, but lines and pictures in
         ' hundredths of an inch. In points scaled to hundredths of an inch, with the fonts enlarged
         ' to match, both agree. Mono keeps the page's Graphics from page to page.
-        Dim monoDrucker As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not pd.PrintController.IsPreview
+        Dim monoDrucker As Boolean = UpdateLib.Update.IsRunningOnMono() AndAlso Not pd.PrintController.IsPreview
         If monoDrucker AndAlso e.Graphics.PageUnit = GraphicsUnit.Display Then
             e.Graphics.PageUnit = GraphicsUnit.Point
             e.Graphics.ScaleTransform(0.72!, 0.72!)

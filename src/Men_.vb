@@ -834,6 +834,7 @@ Public Class formMenü
             If MenüRezept IsNot Nothing Then
                 ' Only the first key is used.
                 Dim rezept As KochbuchLib.Rezept = kochbuch.FindRezeptByKey(rezeptKeys(0))
+                MenüsGeändert = True
                 MenüRezept.SetzeRezept(rezept)
                 trvRezepte.SelectedNode.Text = MenüRezept.Name
                 SetNodeIcon(trvRezepte.SelectedNode, MenüRezept.Key)
@@ -973,6 +974,7 @@ Public Class formMenü
 
     Private Sub DuplizierenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DuplizierenToolStripMenuItem.Click
         If AktuellesMenü IsNot Nothing Then
+            MenüsGeändert = True
             Dim neuesMenü As KochbuchLib.Menü = AktuellesMenü.Clone
             tmpMenüs.Add(neuesMenü)
             ' The copy keeps the same name and is appended at the end, so list index and tmpMenüs

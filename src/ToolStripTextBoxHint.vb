@@ -62,8 +62,8 @@ Public Class ToolStripTextBoxHint
         End If
 
         If hHinted Then
-            hHinted = False
             MyBase.Text = String.Empty
+            hHinted = False
         End If
         ForeColor = Color.FromKnownColor(KnownColor.ControlText)
     End Sub

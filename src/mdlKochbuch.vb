@@ -197,10 +197,11 @@ Module mdlKochbuch
 
     ''' <summary>
     ''' Opens a web or mail address or a folder with the system's handler. Mono starts no handler for
-    ''' these itself, so there they go to the desktop's opener.
+    ''' these itself, so there they go to the desktop's opener, which takes a "www." address for a file.
     ''' </summary>
     Friend Sub OpenWithShell(ByVal Target As String)
         If UpdateLib.Update.IsRunningOnMono() Then
+            If Target.StartsWith("www.", StringComparison.OrdinalIgnoreCase) Then Target = "http://" & Target
             Process.Start("xdg-open", """" & Target & """")
         Else
             Process.Start(Target)

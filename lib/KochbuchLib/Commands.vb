@@ -97,6 +97,8 @@ Public Class AddRezept
     End Sub
 
     Friend Overrides Sub Undo(data As KochbuchData)
+        ' Keeps the recipe as it stands now (edits replace it), so Redo brings back what was typed.
+        rezept = data.Rezepte(rezept.Key)
         data.Rezepte.Remove(rezept.Key)
         data.OnDataChanged(Nothing, {rezept.Key})
     End Sub
@@ -127,6 +129,7 @@ Public Class AddRezepte
     End Sub
 
     Friend Overrides Sub Undo(data As KochbuchData)
+        rezepte = rezepte.Select(Function(r) data.Rezepte(r.Key)).ToList
         For Each r In rezepte
             data.Rezepte.Remove(r.Key)
         Next

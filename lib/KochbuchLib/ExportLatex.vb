@@ -42,6 +42,7 @@ Public Class ExportLatex
             Abschnitt(tex, Text("Zubereitung"), rezept.Zubereitung)
         Next
         tex.AppendLine("\end{document}")
+        Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(datei)))
         File.WriteAllText(datei, tex.ToString(), New UTF8Encoding(False))
         exportDatei = datei
     End Sub

@@ -40,6 +40,7 @@ Public Class ExportRTF
             If picturesLast Then Bilder(rtf, gezeigt, auflösung, qualität)
         Next
         rtf.Append("}").AppendLine()
+        Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(datei)))
         File.WriteAllText(datei, rtf.ToString(), Encoding.ASCII)
         exportDatei = datei
     End Sub

@@ -28,6 +28,8 @@ Public Class ExportReze
         Try
             Dim name = Path.GetFileNameWithoutExtension(datei)
             Dim bilderOrdner = name & " RezepteBilder"
+            ' The proposed folder (the desktop) may not exist yet.
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(datei)))
             Dim auszug As New KochbuchData
             For Each k In kochbuch.Kategorien
                 If ganzesKochbuch OrElse rezepte.Any(Function(r) r.Kategorien.Contains(k.Key)) Then

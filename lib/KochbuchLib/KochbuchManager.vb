@@ -208,7 +208,7 @@ Partial Public Class KochbuchManager
     End Sub
 
     Public Sub ExecuteCommand(command As KochbuchCommand)
-        If Data Is Nothing Then Return
+        If Data Is Nothing OrElse FilesReadOnly Then Return
         EnsureConsistentData()
         invoker.Execute(command, Data)
     End Sub

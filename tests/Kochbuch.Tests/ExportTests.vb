@@ -78,7 +78,8 @@ Public Class ExportTests
     <Fact>
     Public Sub J17_ExportRezeDerDrucklisteMitBildernUndMenüs()
         Using manager = Kochbuch()
-            Dim datei = NeuerOrdner() & "Druckliste.reze"
+            ' A desktop folder that doesn't exist yet, as on a fresh home.
+            Dim datei = Path.Combine(NeuerOrdner(), "Desktop", "Druckliste.reze")
             Using dialog As New frmExport(manager.recipeBox.GetRecipeBoxRecipes(), manager.Data)
                 Feld(Of ComboBox)(dialog, "cmbDatei").Text = datei
                 Feld(Of CheckBox)(dialog, "chkMenüs").Checked = True
@@ -115,10 +116,12 @@ Public Class ExportTests
     End Sub
 
     <Fact>
-    Public Sub ExportRezeInFehlendenOrdnerWirftSaveKochbuchException()
+    Public Sub ExportRezeUnterEinerDateiWirftSaveKochbuchException()
         Using manager = Kochbuch()
             Dim export As New ExportReze(manager.Data, Nothing, mdlKochbuch.Einstellungen.KochbuchBilderPfad, mdlKochbuch.Einstellungen.KochbuchBilderThumbPfad)
-            Dim fehler = Assert.Throws(Of SaveKochbuchException)(Sub() export.ExportReze(Path.Combine(NeuerOrdner(), "fehlt", "a.reze"), False, False, Size.Empty, -1, False))
+            Dim datei = NeuerOrdner() & "Datei"
+            File.WriteAllText(datei, "")
+            Dim fehler = Assert.Throws(Of SaveKochbuchException)(Sub() export.ExportReze(Path.Combine(datei, "a.reze"), False, False, Size.Empty, -1, False))
             Assert.NotEmpty(fehler.Message)
         End Using
     End Sub
@@ -142,7 +145,7 @@ Public Class ExportTests
     <Fact>
     Public Sub J18_ExportRtfMitBildernNachDerZubereitung()
         Using manager = Kochbuch()
-            Dim datei = NeuerOrdner() & "Druckliste.rtf"
+            Dim datei = Path.Combine(NeuerOrdner(), "Desktop", "Druckliste.rtf")
             Using dialog As New frmExportRTF(manager.Data, manager.recipeBox.GetRecipeBoxRecipes())
                 Feld(Of ComboBox)(dialog, "cmbDatei").Text = datei
                 Feld(Of CheckBox)(dialog, "chkBilderExportieren").Checked = True
@@ -263,7 +266,7 @@ Public Class ExportTests
     <Fact>
     Public Sub J22_ExportLatexMaskiertSonderzeichen()
         Using manager = Kochbuch()
-            Dim datei = NeuerOrdner() & "Kochbuch.tex"
+            Dim datei = Path.Combine(NeuerOrdner(), "Desktop", "Kochbuch.tex")
             Using dialog As New frmExportLatex(manager.Data, New List(Of Rezept)(manager.getSortedRecipes()))
                 Feld(Of ComboBox)(dialog, "cmbDatei").Text = datei
                 Assert.Equal({Erfolgreich()}, Exportieren(dialog))

@@ -131,15 +131,15 @@ Public Class MenueTests
     <Fact>
     Public Sub J86_UmbenennenUndDuplizieren()
         Dim dialog = Öffnen()
-        Antworten(Sub(f) Eingeben(f, "Sonntagsbraten"))
-        Klicken(dialog, "BearbeitenToolStripMenuItem_Click")
         Dim liste = Feld(Of ListBox)(dialog, "lstMenüs")
-        Assert.Equal("Sonntagsbraten", liste.Items(0))
-        Assert.Equal("Sonntagsbraten", Arbeitskopie(dialog)(0).Name)
-
         Klicken(dialog, "DuplizierenToolStripMenuItem_Click")
         Assert.Equal(2, liste.SelectedIndex)
-        Assert.Equal("Sonntagsbraten", liste.Items(2))
+        Assert.True(dialog.MenüsGeändert)
+
+        Antworten(Sub(f) Eingeben(f, "Sonntagsbraten"))
+        Klicken(dialog, "BearbeitenToolStripMenuItem_Click")
+        Assert.Equal({"Sonntag", "Montag", "Sonntagsbraten"}, liste.Items.Cast(Of String).ToArray)
+        Assert.Equal("Sonntagsbraten", Arbeitskopie(dialog)(2).Name)
         Klicken(dialog, "cmdRezeptHinzufügen_Click")
         Assert.Equal("Vorspeise: Salat vom Markt, Neues Rezept | Hauptgericht: Gulasch", Text(Arbeitskopie(dialog)(2)))
         Assert.Equal("Vorspeise: Salat vom Markt | Hauptgericht: Gulasch", Text(Arbeitskopie(dialog)(0)))
@@ -183,6 +183,9 @@ Public Class MenueTests
         Dim dialog = Öffnen()
         Dim baum = BaumVon(dialog)
         Dim eintrag = Arbeitskopie(dialog)(0).Menüpunkte(0).Rezepte(0)
+        baum.SelectedNode = baum.Nodes(1).Nodes(0)
+        Ablegen(dialog, Feld(Of Control)(dialog, "pnlRezept"), New Point(2, 2), tiramisu.Key)
+        Assert.True(dialog.MenüsGeändert)
         baum.SelectedNode = baum.Nodes(0).Nodes(0)
         Feld(Of TextBox)(dialog, "txtName").Text = " tiramisu"
         Feld(Of RadioButton)(dialog, "optLink").Checked = True

@@ -56,6 +56,11 @@ Public Class RezeptTests
             Assert.Equal("Kuchen", Manager(fenster).Data.Rezepte.Values.Single.Name)
             Klicken(fenster, "mnuBearbeitenWiederholen_Click")
             Assert.Empty(Manager(fenster).Data.Rezepte)
+            ' The new recipe undone and redone comes back as it was edited.
+            Klicken(fenster, "mnuBearbeitenRückgängig_Click")
+            Klicken(fenster, "mnuBearbeitenRückgängig_Click")
+            Klicken(fenster, "mnuBearbeitenWiederholen_Click")
+            Assert.Equal("Kuchen", Manager(fenster).Data.Rezepte.Values.Single.Name)
             fenster.Close()
         End Using
     End Sub
@@ -142,6 +147,7 @@ Public Class RezeptTests
             Assert.False(Feld(Of Button)(fenster, "cmdNeu").Enabled)
             ' Changes made before were saved by the switch.
             Assert.True(Manager(fenster).IsSaved)
+            Klicken(fenster, "mnRezeptDuplizieren_Click")
             Assert.Equal("Suppe", Manager(fenster).Data.Rezepte.Values.Single.Name)
             Klicken(fenster, "mnuDateiSchreibgeschütztGeöffnet_Click")
             Warten()

@@ -101,6 +101,7 @@ Public Class StartTests
         Dim log = BrowserStandIn(ordner)
         Using fenster = Hauptfenster(), info As New frmInfo, spenden As New frmSpenden, optionen As New frmOptionen(mdlKochbuch.Einstellungen)
             Assert.Equal("Version 4.0.0.0", Feld(Of Label)(info, "LabelVersion").Text)
+            Assert.Equal("Copyright © Anna und Ben Beispiel", Feld(Of Label)(info, "LabelCopyright").Text)
             Assert.Equal("https://www.rezeptseite.example/xx/kochbuch/releasenotes", Öffnet(log, Sub() Klicken(fenster, "ReleasenotesToolStripMenuItem_Click")))
             Assert.Equal("https://www.spendenseite.example/spenden/kochbuch", Öffnet(log, Sub() Aufrufen(spenden, "lnkPayPal_LinkClicked", spenden, Nothing)))
             Assert.Equal("mailto:kochbuch@rezepte-seite.example", Öffnet(log, Sub() Aufrufen(info, "lblMail_LinkClicked", info, Nothing)))

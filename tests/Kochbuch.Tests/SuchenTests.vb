@@ -116,6 +116,9 @@ Public Class SuchenTests
         Using fenster = Hauptfenster(kochbuch)
             Dim text = Feld(Of ToolStripTextBoxHint)(fenster, "mnuSuchenText")
             Dim liste = Feld(Of ListBox)(fenster, "lstQuicksearch")
+            text.Focus()
+            Warten()
+            Assert.False(liste.Visible)
             text.Text = "tomat"
             Warten()
             Assert.True(liste.Visible)

@@ -386,7 +386,9 @@ Public Class DruckenTests
             Dim druck As New DruckenView()
             Assert.Equal(22.0F, Feld(Of FontDialog)(druck, "DruckFont").Font.Size)
             Dim drucken = NeuesDrucken(fenster, keys, druck)
-            Assert.True(Gedruckt(drucken).Count >= 2 * klein)
+            ' Which font "Arial" resolves to depends on the installed fonts; the pages get more either way.
+            Assert.True(Gedruckt(drucken).Count > klein)
+            Assert.Equal(22.0F, Feld(Of Font)(drucken, "textFont").Size)
             Dim name = Feld(Of Font)(drucken, "überschriftFont")
             Assert.Equal(33.0F, name.Size)
             Assert.True(name.Bold)

@@ -166,7 +166,8 @@ Public Class SyncTests
             Dim gesehen = False
             Dim seiten As New List(Of String)
             BeiFenster(Function(f) TypeOf f Is frmSync, Sub(f)
-                                                            gesehen = Feld(Of Panel)(f, "pnlStart").Visible
+                                                            ' The lower buttons are as high as the one above them (their text shows).
+                                                            gesehen = Feld(Of Panel)(f, "pnlStart").Visible AndAlso Feld(Of Button)(f, "cmdTokenVorhanden").Height = Feld(Of Button)(f, "cmdAktivieren").Height
                                                             seiten.Add(Öffnet(browser, Sub() Aufrufen(f, "lblWebsiteInfo_LinkClicked", f, Nothing)))
                                                             seiten.Add(Öffnet(browser, Sub() Aufrufen(f, "lnkAGB_LinkClicked", f, Nothing)))
                                                             f.Close()

@@ -22,8 +22,12 @@ if ! lpstat -r 2>/dev/null | grep -q "scheduler is running"; then
     cupsd
     for _ in $(seq 50); do lpstat -r 2>/dev/null | grep -q "scheduler is running" && break; sleep 0.2; done
 fi
-# A raw queue: the PostScript of Mono goes to cups-pdf as it is. Through a driver's filters the
+# The cups-pdf driver's PPD gives Mono the paper sizes and sources (page setup needs them; a raw
+# queue has none). Its filter line is made to take Mono's PostScript as it is: through pstops the
 # pages after the first of a landscape job come out turned and cut off.
-lpadmin -p PDF -v cups-pdf:/ -E -m raw 2>/dev/null
+ppd="$(mktemp)"
+sed 's|^\*% cupsFilter:.*|*cupsFilter: "application/postscript 0 -"|' /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd > "$ppd"
+lpadmin -p PDF -v cups-pdf:/ -E -P "$ppd" 2>/dev/null
+rm -f "$ppd"
 lpadmin -d PDF
 lpstat -d -p PDF

@@ -62,6 +62,7 @@ Public Class ToolStripTextBoxHint
         End If
 
         If hHinted Then
+            ' Cleared while still hinted, so no TextChanged handler takes the hint for typed text.
             MyBase.Text = String.Empty
             hHinted = False
         End If

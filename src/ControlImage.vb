@@ -153,6 +153,7 @@ Public Class ControlImage
     End Property
 
     Private Sub BildLöschenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BildLöschenToolStripMenuItem.Click
+        If Me.sSchreibgeschützt Then Exit Sub
         Dim BildPfad As String = Einstellungen.KochbuchBilderPfad & Me.bBilder(Me.aAktuellesBild)
 
         If MessageBox.Show(Übersetzen.Translate("BildWirklichLöschen"), Übersetzen.Translate("BildWirklichLöschenCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
@@ -219,7 +220,7 @@ Public Class ControlImage
     End Sub
 
     Private Sub ctrImage_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Me.DragDrop
-        If Me.Kochbuch Is Nothing Then Exit Sub
+        If Me.Kochbuch Is Nothing OrElse Me.sSchreibgeschützt Then Exit Sub
 
         Dim Bilder() As String = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
         Dim neuindex As Integer

@@ -166,7 +166,7 @@ Public Class Drucken
                 End Try
             Else
                 If restText.Length > 0 Then
-                    restText = DruckeTextInRectangle(restText, New RectangleF(e.MarginBounds.Left, PositionY, e.MarginBounds.Width, e.MarginBounds.Height), e.Graphics)
+                    restText = DruckeTextInRectangle(restText, New RectangleF(e.MarginBounds.Left, PositionY, e.MarginBounds.Width, e.MarginBounds.Bottom - PositionY), e.Graphics)
                     If restText.Length > 0 Then
                         e.HasMorePages = True
                         Return
@@ -478,7 +478,9 @@ Public Class Drucken
         End If
 
         If Not String.IsNullOrEmpty(überschrift) Then
-            gr.DrawString(überschrift, New Drawing.Font(textFont, FontStyle.Bold), Drawing.Brushes.Black, New RectangleF(marginBounds.Left, PositionY, marginBounds.Width - bildPosition.Width, linienHöhe * 1.25!), stringFormat)
+            Using fett As New Drawing.Font(textFont, FontStyle.Bold)
+                gr.DrawString(überschrift, fett, Drawing.Brushes.Black, New RectangleF(marginBounds.Left, PositionY, marginBounds.Width - bildPosition.Width, linienHöhe * 1.25!), stringFormat)
+            End Using
             PositionY += linienHöhe * 1.5!
         End If
 

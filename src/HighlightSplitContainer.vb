@@ -11,7 +11,9 @@ Public Class HighlightSplitContainer
 
     Protected Overrides Sub OnMouseEnter(e As EventArgs)
         If SplitterRectangle.Contains(PointToClient(MousePosition)) Then
-            CreateGraphics().FillRectangle(New Pen(highlightColor).Brush, SplitterRectangle)
+            Using g = CreateGraphics(), stift As New Pen(highlightColor), pinsel = stift.Brush
+                g.FillRectangle(pinsel, SplitterRectangle)
+            End Using
         End If
         MyBase.OnMouseEnter(e)
     End Sub

@@ -32,40 +32,40 @@ Partial Public Class formKochbuch
                     ' distance, vertical splitter distance, one skipped line, two column widths,
                     ' then the recipe view's width, height, X, Y, window state and zoom. Every
                     ' read depends on this order.
-                    Dim reader As New StreamReader(Speicherung & "Position.pos")
-                    frmKochbuchGröße.WindowState = CType(CInt(reader.ReadLine), FormWindowState)
-                    KochbuchPos.Height = CInt(reader.ReadLine)
-                    KochbuchPos.Width = CInt(reader.ReadLine)
-                    ' X and Y are stored relative to the working area, so adding its left and top
-                    ' gives screen coordinates.
-                    KochbuchPos.X = CInt(reader.ReadLine) + arbeitsfläche.Left
-                    KochbuchPos.Y = CInt(reader.ReadLine) + arbeitsfläche.Top
-                    ' A bad value here is ignored. ReadLine has already consumed the line, so the
-                    ' reads that follow stay aligned.
-                    Try
-                        spcKochbuch.SplitterDistance = CInt(reader.ReadLine)
-                    Catch
-                    End Try
-                    Try
-                        vSplitterDistance = CInt(reader.ReadLine)
-                    Catch
-                    End Try
-                    ' This line is read and discarded only to keep the positions of the later
-                    ' lines. Files that end early skip all remaining sections.
-                    If reader.Peek <> -1 Then reader.ReadLine() ' Suchstapel blanken
-                    If reader.Peek <> -1 Then
-                        lsvRezepte.Columns(0).Width = CInt(reader.ReadLine)
-                        lsvRezepte.Columns(1).Width = CInt(reader.ReadLine)
+                    Using reader As New StreamReader(Speicherung & "Position.pos")
+                        frmKochbuchGröße.WindowState = CType(CInt(reader.ReadLine), FormWindowState)
+                        KochbuchPos.Height = CInt(reader.ReadLine)
+                        KochbuchPos.Width = CInt(reader.ReadLine)
+                        ' X and Y are stored relative to the working area, so adding its left and top
+                        ' gives screen coordinates.
+                        KochbuchPos.X = CInt(reader.ReadLine) + arbeitsfläche.Left
+                        KochbuchPos.Y = CInt(reader.ReadLine) + arbeitsfläche.Top
+                        ' A bad value here is ignored. ReadLine has already consumed the line, so the
+                        ' reads that follow stay aligned.
+                        Try
+                            spcKochbuch.SplitterDistance = CInt(reader.ReadLine)
+                        Catch
+                        End Try
+                        Try
+                            vSplitterDistance = CInt(reader.ReadLine)
+                        Catch
+                        End Try
+                        ' This line is read and discarded only to keep the positions of the later
+                        ' lines. Files that end early skip all remaining sections.
+                        If reader.Peek <> -1 Then reader.ReadLine() ' Suchstapel blanken
                         If reader.Peek <> -1 Then
-                            recipeViewFormGröße.Größe = New Size(CInt(reader.ReadLine), CInt(reader.ReadLine))
-                            recipeViewFormGröße.Position = New Point(CInt(reader.ReadLine), CInt(reader.ReadLine))
-                            recipeViewFormGröße.WindowState = CType(CInt(reader.ReadLine), FormWindowState)
-                            ' The stored zoom is only applied while the current setting equals
-                            ' 200. Otherwise this last line is left unread.
-                            If einstellungen.BilderÜbersichtZoom = 200 Then einstellungen.BilderÜbersichtZoom = CInt(reader.ReadLine)
+                            lsvRezepte.Columns(0).Width = CInt(reader.ReadLine)
+                            lsvRezepte.Columns(1).Width = CInt(reader.ReadLine)
+                            If reader.Peek <> -1 Then
+                                recipeViewFormGröße.Größe = New Size(CInt(reader.ReadLine), CInt(reader.ReadLine))
+                                recipeViewFormGröße.Position = New Point(CInt(reader.ReadLine), CInt(reader.ReadLine))
+                                recipeViewFormGröße.WindowState = CType(CInt(reader.ReadLine), FormWindowState)
+                                ' The stored zoom is only applied while the current setting equals
+                                ' 200. Otherwise this last line is left unread.
+                                If einstellungen.BilderÜbersichtZoom = 200 Then einstellungen.BilderÜbersichtZoom = CInt(reader.ReadLine)
+                            End If
                         End If
-                    End If
-                    reader.Close()
+                    End Using
                     ' Only reached when every read above succeeded. Any exception skips applying
                     ' the recipe view sizes.
                     recipeView.SetFormSizes(vSplitterDistance, recipeViewFormGröße)

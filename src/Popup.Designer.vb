@@ -6,6 +6,8 @@ Partial Class Popup
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            ' The timer is made in New, outside components.
+            If disposing Then timer.Dispose()
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

@@ -159,10 +159,13 @@ Public Class RecipePictureBox
     End Sub
 
     Private Sub ImageLoader_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        ' Runs on the worker thread; the bitmap is handed to the UI thread through e.Result.
-        If Not e.Cancel Then
+        ' Runs on the worker thread; the bitmap is handed to the UI thread through e.Result. A
+        ' load cancelled meanwhile disposes its bitmap, because nothing receives it.
+        Dim worker = DirectCast(sender, System.ComponentModel.BackgroundWorker)
+        If Not worker.CancellationPending Then
             Dim picturePath = CStr(e.Argument)
             e.Result = thumbnailCreator.CreateThumbnail(picturePath, MaxSize)
+            If worker.CancellationPending Then DirectCast(e.Result, Bitmap).Dispose()
         End If
     End Sub
 
@@ -189,7 +192,7 @@ Public Class RecipePictureBox
     End Sub
 
     Public Function CanTurn() As Boolean
-        If currentPictureName Is Nothing Then
+        If currentPictureName Is Nothing OrElse Image Is Nothing Then
             Return False
         Else
             ' Turning is offered only when the picture exists in the picture folder, whatever path

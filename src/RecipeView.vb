@@ -22,9 +22,13 @@ Public Class RecipeView
     Protected Overrides Sub Dispose(disposing As Boolean)
         Try
             ' Detach so the manager no longer calls into a disposed view.
+            ' Pending edits are committed, and the timer is stopped so it never fires on a
+            ' disposed view.
             If disposing AndAlso mKochbuch IsNot Nothing Then
+                CommitRecipe()
                 RemoveHandler mKochbuch.DoCommitChanges, AddressOf CommitRecipe
             End If
+            If disposing Then tmrCommitRecipe.Dispose()
         Finally
             MyBase.Dispose(disposing)
         End Try
@@ -63,13 +67,13 @@ Public Class RecipeView
 
             MyBase.Kochbuch = value
 
-            If mKochbuch.Data IsNot Nothing Then
+            If mKochbuch IsNot Nothing AndAlso mKochbuch.Data IsNot Nothing Then
                 Dim sources = mKochbuch.Data.GetListOfRecipeSources()
                 FillSourcesAutoCompleteList(sources)
                 SetCategories(mKochbuch.Data.Kategorien)
             End If
 
-            AddHandler value.DoCommitChanges, AddressOf CommitRecipe
+            If value IsNot Nothing Then AddHandler value.DoCommitChanges, AddressOf CommitRecipe
         End Set
     End Property
 

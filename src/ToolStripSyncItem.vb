@@ -136,7 +136,9 @@ Public Class ToolStripSyncItem
         End Select
 
         If server IsNot Nothing AndAlso server.RecipeConflictCount() > 0 Then
-            Graphics.FromImage(img).DrawImageUnscaled(My.Resources.SyncKonflikt, 0, 0)
+            Using g = Graphics.FromImage(img), konflikt = My.Resources.SyncKonflikt
+                g.DrawImageUnscaled(konflikt, 0, 0)
+            End Using
         End If
         Me.Image = img
     End Sub

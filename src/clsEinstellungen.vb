@@ -81,11 +81,11 @@ Public Class clsEinstellungen
         End If
 
         ' The defaults use a %AppData% placeholder and forward slashes. GetFullPath below turns
-        ' them into a normal Windows path.
-        KochbuchDateiPfad = Einstellungen.GetString("/Pfade/KochbuchDatei", "%AppData%/Muster Software/Kochbuch/Rezepte.rez")
-        KochbuchMenüsPfad = Einstellungen.GetString("/Pfade/MenüsDatei", "%AppData%/Muster Software/Kochbuch/Menüs.mnu")
-        KochbuchBilderPfad = Einstellungen.GetString("/Pfade/BilderOrdner", "%AppData%/Muster Software/Kochbuch/RezepteBilder/")
-        KochbuchBackupPfad = Einstellungen.GetString("/Pfade/BackupOrdner", "%AppData%/Muster Software/Kochbuch/Backup/")
+        ' them into a normal Windows path. Paths imported from Settings.txt take their place.
+        KochbuchDateiPfad = Einstellungen.GetString("/Pfade/KochbuchDatei", If(KochbuchDateiPfad, "%AppData%/Muster Software/Kochbuch/Rezepte.rez"))
+        KochbuchMenüsPfad = Einstellungen.GetString("/Pfade/MenüsDatei", If(KochbuchMenüsPfad, "%AppData%/Muster Software/Kochbuch/Menüs.mnu"))
+        KochbuchBilderPfad = Einstellungen.GetString("/Pfade/BilderOrdner", If(KochbuchBilderPfad, "%AppData%/Muster Software/Kochbuch/RezepteBilder/"))
+        KochbuchBackupPfad = Einstellungen.GetString("/Pfade/BackupOrdner", If(KochbuchBackupPfad, "%AppData%/Muster Software/Kochbuch/Backup/"))
         'Stellt falls notwendig die Einstellungen auf portables Nutzen um
         If Portable Then
             ' Portable use keeps only the file or folder name and places it beside the program.

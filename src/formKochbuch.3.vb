@@ -23,7 +23,7 @@ Partial Public Class formKochbuch
             Static lastActivation As DateTime = Nothing
             ' While the intro is visible, the first activation and quick repeats only refocus
             ' the intro. Any other activation shuts it down.
-            If lastActivation = Nothing OrElse DateTime.Now.Subtract(lastActivation).Milliseconds <= 100 Then
+            If lastActivation = Nothing OrElse DateTime.Now.Subtract(lastActivation).TotalMilliseconds <= 100 Then
                 lastActivation = DateTime.Now
                 frmIntro.Focus()
             Else

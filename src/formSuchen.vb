@@ -330,6 +330,7 @@ Public Class formSuchen
         ' After the popup closes, fading is skipped only if this form is still the active one.
         NoOpacChange = Form.ActiveForm Is Me
         RefreshOpacity()
+        NoOpacChange = False
     End Sub
 
     Private Sub cmbKategorieMulti_PopupShown(sender As Object, e As EventArgs) Handles cmbKategorieMulti.PopupShown
@@ -346,7 +347,7 @@ Public Class formSuchen
     End Sub
 
     Private Sub lsvSuchergebnisse_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles lsvSuchergebnisse.KeyPress
-        If e.KeyChar = Chr(13) OrElse e.KeyChar = Chr(32) Then
+        If (e.KeyChar = Chr(13) OrElse e.KeyChar = Chr(32)) AndAlso Owner IsNot Nothing Then
             Owner.Activate()
         End If
     End Sub

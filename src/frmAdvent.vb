@@ -53,12 +53,12 @@ Public Class frmAdvent
         url = "https://app.rezeptdienst.example/" & document & "_" & Einstellungen.ProgrammSprache.ToLowerInvariant & ".htm"
 
         Try
-            wClient.OpenRead(url)
+            wClient.OpenRead(url).Close()
         Catch ex As Net.WebException
             'Sprachdatei nicht vorhanden - Standard-Syncro-Info anzeigen
             url = "https://app.rezeptdienst.example/" & document & ".htm"
             ' If this fails too, the error ends up in e.Error and the form is never shown.
-            wClient.OpenRead(url)
+            wClient.OpenRead(url).Close()
         End Try
 
         e.Result = url
@@ -69,9 +69,9 @@ Public Class frmAdvent
             If e.Error Is Nothing Then
                 Dim url As String = DirectCast(e.Result, String)
 
-                ' Stores the year times ten plus the index, so index 3 adds 3; a fresh form opened
-                ' for a document adds 0.
-                Einstellungen.Advent = Date.Now.Year * 10 + adventIndex
+                ' Stores the year times ten plus the index, so index 3 adds 3. A page opened for a
+                ' document leaves the Advent progress as it is.
+                If Not syncroInfo Then Einstellungen.Advent = Date.Now.Year * 10 + adventIndex
                 Einstellungen.Speichern()
 
                 WebBrowser1.Navigate(url)

@@ -84,6 +84,10 @@ Public Class frmBilderÜbersicht
 
             DisposeImages()
 
+            ' Disposing a box also takes it out of flpBilder.
+            For Each c As Control In flpBilder.Controls.Cast(Of Control).ToArray
+                c.Dispose()
+            Next
             flpBilder.Controls.Clear()
             For i As Integer = 0 To bBilder.Count - 1
                 flpBilder.Controls.Add(CreatePictureBox(bBilder(i)))

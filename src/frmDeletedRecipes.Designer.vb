@@ -6,6 +6,7 @@ Partial Class frmDeletedRecipes
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            If disposing Then RemoveHandler cookbook.Server.DownloadedDeletedRecipes, AddressOf Server_DownloadedDeletedRecipes
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If

@@ -62,6 +62,7 @@ Partial Class frmGroßBild
         '
         Me.navigation.BackColor = System.Drawing.Color.Transparent
         Me.navigation.CloseVisible = True
+        Me.navigation.ContextMenuStrip = Me.TurnImageStrip
         Me.navigation.Location = New System.Drawing.Point(0, 0)
         Me.navigation.Name = "navigation"
         Me.navigation.Size = New System.Drawing.Size(94, 33)

@@ -154,6 +154,8 @@ Public Class frmGroßBild
 		' Stores the grab point in picture coordinates, so during a move e.X minus this value is
 		' the picture's new left edge.
 		mouseDownPos = New Point(0 - picVorschau.Left + e.X, 0 - picVorschau.Top + e.Y)
+		' A drag that ended outside the arrows and close button swallowed no click.
+		ignoreNextMouseClick = False
 	End Sub
 
 	Private Sub picVorschau_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseMove

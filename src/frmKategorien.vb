@@ -341,10 +341,11 @@ Public Class frmKategorien
 
     Private Sub frmKategorien_FormClosed(sender As Object, e As FormClosedEventArgs) _
         Handles MyBase.FormClosed
-        ' Setting WithEvents fields to Nothing detaches the Reloaded and DataChanged handlers, so
-        ' the closed form stops reacting to data changes.
+        ' Setting WithEvents fields to Nothing detaches the Reloaded, DataChanged and
+        ' UndoRedoChange handlers, so the closed form stops reacting to data and undo changes.
         Me.kochbuch = Nothing
         kData = Nothing
+        undoInvoker = Nothing
     End Sub
 
     Public Overloads Sub Show(ByVal owner As Form)

@@ -47,15 +47,10 @@ Partial Public Class frmMergeConflict
             Me.Dispose()
             Return
         End If
+        If IsDisposed Then Return
         ' Runs after InitializeMerge, which has already prepended the recipe name and a comma to
         ' the tags of the form and Label4.
         mdlKochbuch.Übersetzen.TranslateControl(Me)
-
-        ' Without an origin there is no three-way merge. The local recipe object itself becomes
-        ' the edited recipe, so changes in txt are written straight into rezeptLokal.
-        If rezeptConflict.rezeptOrigin Is Nothing Then
-            mergedRezept = rezeptConflict.rezeptLokal
-        End If
 
         ' Removed again in Dispose, so the data source does not keep calling into a closed form.
         AddHandler kochbuch.Data.DataChanged, AddressOf Server_DataChanged
@@ -83,7 +78,17 @@ Partial Public Class frmMergeConflict
 
         rezeptConflict.rezeptOrigin = rezeptConflict.rezeptOrigin
 
-        If Not rezeptConflict.rezeptOrigin Is Nothing Then
+        ' A reload may have ended the conflict of a part, so every mark is set anew.
+        For Each teil As ListViewItem In lsvRezeptTeile.Items
+            teil.Checked = False
+            teil.BackColor = lsvRezeptTeile.BackColor
+        Next
+
+        ' Without an origin there is no three-way merge. The local recipe object itself becomes
+        ' the edited recipe, so changes in txt are written straight into rezeptLokal.
+        If rezeptConflict.rezeptOrigin Is Nothing Then
+            mergedRezept = rezeptConflict.rezeptLokal
+        Else
             mergedRezept = MergeRezept.MergeRezept(rezeptConflict.rezeptOrigin, rezeptConflict.rezeptLokal, rezeptConflict.rezeptRemote, True)
 
             ' Item 0 is selected first, so a part is always shown even if no part conflicts.
@@ -377,9 +382,10 @@ Partial Public Class frmMergeConflict
     ''' Neue Daten wurden eingefügt. Neu laden
     ''' </summary>
     Private Sub Server_DataChanged(ByVal kategorienKey As System.Collections.Generic.ICollection(Of Integer), ByVal rezepteKey As System.Collections.Generic.ICollection(Of Integer), ByVal bilderKey As System.Collections.Generic.ICollection(Of String))
-        ' Any data change reloads the conflict and rebuilds mergedRezept, so edits typed into txt
-        ' are lost. If the server no longer reports a conflict for this recipe, the dialog closes
-        ' with OK.
+        ' A change of this recipe reloads the conflict and rebuilds mergedRezept, so edits typed
+        ' into txt are lost. If the server no longer reports a conflict for this recipe, the
+        ' dialog closes with OK.
+        If Not rezepteKey.Contains(rezeptConflict.rezeptLokal.Key) Then Return
         If Not LoadRecipeConflict(rezeptConflict.Uid) Then
             closeWithoutAsking = True
             Me.DialogResult = Windows.Forms.DialogResult.OK

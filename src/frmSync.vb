@@ -93,6 +93,8 @@ Public Class frmSync
 
     Private Sub server_Registered(token As String, [error] As Exception)
         If token Is Nothing Then
+            ' Register again attaches the handler anew.
+            RemoveHandler kochbuch.Server.Registered, AddressOf server_Registered
             kochbuch.Server.Enabled = False
             EnablePanel(pnlNeu)
             If [error] IsNot Nothing Then
@@ -113,6 +115,8 @@ Public Class frmSync
         ' Any failed login, even one right after registration, clears the sync data and returns to
         ' code entry.
         If Not loggedIn Then
+            ' A new attempt attaches the handler anew.
+            RemoveHandler kochbuch.Server.LoginResult, AddressOf server_LoginResultAfterRegistering
             kochbuch.Server.Enabled = False
             kochbuch.Data.Sync.Reset()
             EnablePanel(pnlTokenEingabe)

@@ -81,7 +81,7 @@ Public Class uscBewerten
             If Me.XBild IsNot XBild Then
                 XSchwarz = XBild
                 ' The gray X is only derived from a non-Nothing image.
-                If XSchwarz IsNot Nothing Then XGrau = KochbuchLib.ThumbnailImageCreator.LightenImage(XSchwarz)
+                XGrau = If(XSchwarz Is Nothing, Nothing, KochbuchLib.ThumbnailImageCreator.LightenImage(XSchwarz))
                 AlignImages()
                 ZeigeSterne()
             End If
@@ -122,6 +122,8 @@ Public Class uscBewerten
                 Next idx
                 Me.Size = New Size(XSchwarz.Width + 2 + (picBilder.Length - 1) * (Bild.Width + 2), Bild.Height)
             Else
+                ' Without an X image its box takes no room, so it covers no star.
+                picBilder(0).Size = Size.Empty
                 For idx = 1 To picBilder.GetUpperBound(0)
                     picBilder(idx).Size = Bild.Size
                     picBilder(idx).Location = New Point((idx - 1) * (Bild.Width + 2), 0)

@@ -103,6 +103,10 @@ Public Class BilderTests
             Dim bilderOrdner = Path.Combine(ordner, "RezepteBilder")
             Assert.Equal({"kuchen.jpg", "suppe (2).png", "suppe.png"}, Directory.GetFiles(bilderOrdner).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
             Assert.Equal(fotos.TrimEnd(Path.DirectorySeparatorChar), mdlKochbuch.Einstellungen.LetzerBilderOrdner)
+            ' A read-only recipe pane takes no drop.
+            Feld(Of RecipeView)(fenster, "recipeView").ReadOnly = True
+            Aufrufen(bereich, "ctrImage_DragDrop", bereich, e)
+            Assert.Equal(3, rezept.Bilder.Count)
             fenster.Close()
         End Using
     End Sub
@@ -170,6 +174,13 @@ Public Class BilderTests
             Assert.Equal("Das Bild wird von keinem anderen Rezept verwendet. Soll die Bilddatei auch gelöscht werden?", gezeigt(1))
             Assert.Empty(rezept.Bilder)
             Assert.False(File.Exists(Path.Combine(ordner, "RezepteBilder", "eigen.png")))
+
+            ' A read-only recipe pane removes nothing.
+            bereich.Bilder = anderes.Bilder
+            Feld(Of RecipeView)(fenster, "recipeView").ReadOnly = True
+            gezeigt = Antworten(DialogResult.Yes, DialogResult.No)
+            Klicken(bereich, "BildLöschenToolStripMenuItem_Click")
+            Assert.Equal({"geteilt.png"}, anderes.Bilder)
             fenster.Close()
         End Using
     End Sub
@@ -353,10 +364,27 @@ Public Class BilderTests
 
     <Fact>
     Public Sub J58_DrehenSchreibtDasBildGedrehtZurück()
+        Dim ordner = Starten()
         Dim fotos = NeuerOrdner()
-        Dim datei = NeuesBild(fotos, "quer.png", 6, 2, ImageFormat.Png)
-        ThumbnailImageCreator.RotateBitmapExif(datei, 90, 90)
-        Using gedreht = New ThumbnailImageCreator(False, Color.White).CreateThumbnail(datei, Size.Empty)
+        Using fenster = Hauptfenster()
+            Dim bilder As New List(Of String)
+            Manager(fenster).AddPicture(NeuesBild(fotos, "quer.png", 6, 2, ImageFormat.Png), bilder, -1)
+            ' The large view's context menu turns the picture, and closing writes it back.
+            Using groß As New frmGroßBild(Manager(fenster))
+                groß.Initialize(bilder.AsReadOnly, 0)
+                groß.Show(fenster)
+                Warten(500)
+                Dim menü = Feld(Of PictureNavigation)(groß, "navigation").ContextMenuStrip
+                Assert.Same(Feld(Of ContextMenuStrip)(groß, "TurnImageStrip"), menü)
+                Dim öffnen As New ComponentModel.CancelEventArgs
+                Aufrufen(groß, "TurnImageStrip_Opening", menü, öffnen)
+                Assert.False(öffnen.Cancel)
+                Feld(Of ToolStripMenuItem)(groß, "TurnLeft").PerformClick()
+                groß.Close()
+            End Using
+            fenster.Close()
+        End Using
+        Using gedreht = New ThumbnailImageCreator(False, Color.White).CreateThumbnail(Path.Combine(ordner, "RezepteBilder", "quer.png"), Size.Empty)
             Assert.Equal(New Size(2, 6), gedreht.Size)
         End Using
     End Sub

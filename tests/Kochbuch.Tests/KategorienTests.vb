@@ -246,6 +246,7 @@ Public Class KategorienTests
             Klicken(dialog, "cmdAbbrechen_Click")
             Warten(100)
             Assert.False(dialog.Visible)
+            Assert.Equal(0, Handler(km.invoker, "UndoRedoChange", "invoker_UndoRedoChange"))
             km.Undo()
             km.Redo()
             Assert.Equal("Fisch", km.Data.Kategorien(8).Name)

@@ -31,6 +31,20 @@ Public Class RezeptTests
             Assert.Equal({"Tomatensuppe"}, Ausgewählt(fenster))
             Dim kategorie = Manager(fenster).Data.Kategorien(0).Key
             Assert.Contains(kategorie, rezept.Kategorien)
+            ' A view disposed before its timer commits the edit, and one can be detached.
+            Using ansicht As New RecipeView
+                ansicht.Kochbuch = Manager(fenster)
+                ansicht.RecipeKey = rezept.Key
+                Feld(Of TextBox)(ansicht, "txtName").Text = "Tomatencremesuppe"
+                ansicht.Kochbuch = Nothing
+                ansicht.Kochbuch = Manager(fenster)
+            End Using
+            Assert.Equal("Tomatencremesuppe", Manager(fenster).Data.FindRezeptByKey(rezept.Key).Name)
+            ' Without an X image, no box lies on the stars.
+            Using sterne As New uscBewerten With {.BewertenBild = New Bitmap(16, 16)}
+                Dim boxen = Feld(Of PictureBox())(sterne, "picBilder")
+                Assert.False(boxen(0).Bounds.IntersectsWith(boxen(1).Bounds))
+            End Using
             Assert.False(Manager(fenster).IsSaved)
             Aufrufen(fenster, "mnuDateiSpeichern_Click", Nothing, EventArgs.Empty)
             Assert.True(Manager(fenster).IsSaved)
@@ -39,7 +53,7 @@ Public Class RezeptTests
         Dim wieder As New KochbuchManager(Path.Combine(ordner, "Rezepte.rez"), Path.Combine(ordner, "Menüs.mnu"), ordner, ordner, ordner)
         wieder.LoadFiles(False)
         Dim geladen = wieder.Data.Rezepte.Values.Single
-        Assert.Equal("Tomatensuppe", geladen.Name)
+        Assert.Equal("Tomatencremesuppe", geladen.Name)
         Assert.Equal(1, geladen.Kategorien.Count)
     End Sub
 

@@ -48,6 +48,17 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub J01_AlteEinstellungenBringenIhrePfadeMit()
+        Starten()
+        Dim ordner = NeuerOrdner()
+        File.WriteAllLines(Path.Combine(ordner, "Settings.txt"), {"4", "False", "German", "01.12.2026 10:00:00", "01.12.2026 10:00:00",
+            "/daten/Meine.rez", "/daten/Meine.mnu", "/daten/MeineBilder/", "/daten/MeineSicherung/", "True", "True", "True", "True", "0", "False", "6,5", "6,5", "10"})
+        Dim einstellungen As New clsEinstellungen(ordner, ordner)
+        Assert.Equal(Path.Combine(ordner, "Meine.rez"), einstellungen.KochbuchDateiPfad)
+        Assert.Equal(Path.Combine(ordner, "MeineSicherung") & Path.DirectorySeparatorChar, einstellungen.KochbuchBackupPfad)
+    End Sub
+
+    <Fact>
     Public Sub J06_MitgelieferteBeispielkochbücherLassenSichLaden()
         For Each sprache In {"German", "English"}
             Dim ordner = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Rezepte", sprache)

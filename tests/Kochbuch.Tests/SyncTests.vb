@@ -203,6 +203,8 @@ Public Class SyncTests
             Klicken(sync, "cmdStartNeu_Click")
             Dim fehler = Feld(Of ErrorProvider)(sync, "erpSync")
             WartenBis(Function() fehler.GetError(Feld(Of TextBox)(sync, "txtNewEmail")) = "Die E-Mail-Adresse ist ungültig.")
+            ' Registering again runs the chain once.
+            Assert.Equal(0, Handler(Manager(fenster).Server, "Registered", "server_Registered"))
 
             Feld(Of TextBox)(sync, "txtNewEmail").Text = "anna@example.org"
             Dim abgelaufen = False
@@ -230,6 +232,7 @@ Public Class SyncTests
             Klicken(sync, "cmdAktivierenTokenVorhanden_Click")
             WartenBis(Function() fehler.GetError(code) = mdlKochbuch.Übersetzen.Translate("UngültigesToken"))
             Assert.Equal("UNBEKANNT", code.Text)
+            Assert.Equal(0, Handler(Manager(fenster).Server, "LoginResult", "server_LoginResultAfterRegistering"))
 
             code.Text = Konto(bezahltTage:=0)
             BeiFenster(Function(f) TypeOf f Is frmSyncroExpired, Sub(f) Klicken(f, "cmdErinnern_Click"))
@@ -414,6 +417,9 @@ Public Class SyncTests
                 Klicken(dialog, "cmdRemote_Click")
                 Assert.Equal("Wasser" & vbCrLf & "Zucker", txt.Text)
                 Assert.Equal(Drawing.Color.Green, teile.Items(1).BackColor)
+                ' A change of another recipe keeps what was chosen.
+                NeuesRezept(a, "Brot", "Mehl")
+                Assert.Equal("Wasser" & vbCrLf & "Zucker", txt.Text)
                 Klicken(dialog, "cmdResolve_Click")
                 Assert.Equal(DialogResult.OK, dialog.DialogResult)
             End Using
@@ -446,6 +452,7 @@ Public Class SyncTests
                            Klicken(f, "cmdRestore_Click")
                        End Sub)
             Klicken(Feld(Of ToolStripSyncItem)(fenster, "syncMenu"), "mnuDeletedRecipes_Click")
+            Assert.Equal(0, Handler(a.Server, "DownloadedDeletedRecipes", "Server_DownloadedDeletedRecipes"))
             Dim wieder = a.Data.Rezepte.Values.Single(Function(r) r.Name = "Linsensuppe")
             Assert.Equal(rezept.Uid, wieder.Uid)
             Assert.True(Feld(Of ListView)(fenster, "lsvRezepte").Items(CStr(wieder.Key)).Selected)

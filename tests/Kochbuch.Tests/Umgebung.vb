@@ -107,6 +107,14 @@ Public Module Umgebung
         Throw New MissingMemberException(objekt.GetType.Name, name)
     End Function
 
+    ''' <summary>
+    ''' How many of the handlers of an object's event are the named method.
+    ''' </summary>
+    Public Function Handler(objekt As Object, ereignis As String, methode As String) As Integer
+        Dim liste = Feld(Of [Delegate])(objekt, ereignis & "Event")
+        Return If(liste Is Nothing, 0, liste.GetInvocationList.Count(Function(h) h.Method.Name = methode))
+    End Function
+
     Public Sub Aufrufen(objekt As Object, name As String, ParamArray args As Object())
         Dim typ = objekt.GetType
         While typ.GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly) Is Nothing

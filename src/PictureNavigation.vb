@@ -134,6 +134,8 @@ Public Class PictureNavigation
     End Sub
 
     Private Sub PictureNavigation_MouseClick(sender As Object, e As MouseEventArgs) Handles Me.MouseClick
+        ' The right button opens the context menu only.
+        If e.Button <> MouseButtons.Left Then Return
         Dim region = FindMouseRegion(e.Location)
 
         ' A click outside a visible arrow zone falls through to Close, even when picClose is

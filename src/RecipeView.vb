@@ -21,9 +21,8 @@ Public Class RecipeView
 
     Protected Overrides Sub Dispose(disposing As Boolean)
         Try
-            ' Detach so the manager no longer calls into a disposed view.
-            ' Pending edits are committed, and the timer is stopped so it never fires on a
-            ' disposed view.
+            ' Pending edits are committed first. Then the view detaches, so the manager no longer
+            ' calls into a disposed view, and the timer stops, so it never fires on one.
             If disposing AndAlso mKochbuch IsNot Nothing Then
                 CommitRecipe()
                 RemoveHandler mKochbuch.DoCommitChanges, AddressOf CommitRecipe

@@ -130,6 +130,9 @@ Public Class BilderTests
             Dim navigation = Feld(Of PictureNavigation)(bereich, "navigation")
             Assert.False(navigation.LeftArrowVisible)
 
+            ' The right button only opens the context menu.
+            Aufrufen(navigation, "PictureNavigation_MouseClick", navigation, New MouseEventArgs(MouseButtons.Right, 1, navigation.Width - 3, 50, 0))
+            Assert.Equal(0, bereich.AktuellesBild)
             ' A click in the right fifth of the picture.
             Aufrufen(navigation, "PictureNavigation_MouseClick", navigation, New MouseEventArgs(MouseButtons.Left, 1, navigation.Width - 3, 50, 0))
             Warten(500)

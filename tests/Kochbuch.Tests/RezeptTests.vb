@@ -235,13 +235,16 @@ Public Class RezeptTests
         File.WriteAllText(Path.Combine(ordner, "benutzt.jpg"), "x")
         File.WriteAllText(Path.Combine(ordner, "frei.jpg"), "xyz")
         Dim manager As New KochbuchManager(Path.Combine(ordner, "Rezepte.rez"), Path.Combine(ordner, "Menüs.mnu"), ordner, ordner, ordner)
+        Dim gefunden As ISet(Of String) = Nothing
+        AddHandler manager.UnusedPicturesFound, Sub(bilder, größe) gefunden = bilder
+        ' The first load's report (both unused) arrives before the second load.
         manager.LoadFiles(False)
+        Assert.True(WartenBis(Function() gefunden IsNot Nothing))
+        gefunden = Nothing
         Dim rezept As Rezept = Nothing
         manager.ExecuteCommand(New AddRezept(0, Sub(r) rezept = r))
         rezept.Bilder.Add("benutzt.jpg")
         manager.Save(False)
-        Dim gefunden As ISet(Of String) = Nothing
-        AddHandler manager.UnusedPicturesFound, Sub(bilder, größe) gefunden = bilder
         manager.LoadFiles(False)
         Assert.True(WartenBis(Function() gefunden IsNot Nothing))
         Assert.Contains("frei.jpg", gefunden)

@@ -1,7 +1,6 @@
 Imports System.ComponentModel
 Imports System.Threading
 Imports System.IO
-Imports TranslationLib
 Imports System.Text
 Imports ValdaVio.KochbuchLib
 Imports ValdaVio.KochbuchLib.Suchen

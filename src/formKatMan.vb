@@ -1,7 +1,3 @@
-Imports KochbuchLib.KochHalter
-Imports KochbuchLib.EnumsAndConsts
-Imports TranslationLib.Translation
-
 Partial Public Class formKatMan
     Inherits System.Windows.Forms.Form
 

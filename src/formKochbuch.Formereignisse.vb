@@ -292,7 +292,7 @@ Partial Public Class formKochbuch
 
 #End Region
 
-#Region " MenÜ "
+#Region " Menü "
 
 #Region "MenuItems"
 

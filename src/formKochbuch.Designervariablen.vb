@@ -2,7 +2,6 @@ Option Strict On
 Option Explicit On
 Option Infer Off
 
-Imports ValdaVio.ExtensionMethods
 Imports ValdaVio.KochbuchLib
 
 Partial Public Class formKochbuch

@@ -556,7 +556,7 @@ Public Class formMenü
         If index = -1 Then
             ' A missing course node is created with the course icon, and its name is used both as
             ' key and as text.
-            index = trvRezepte.Nodes.Add(menüPunktName, menüPunktName, CInt(0)).Index
+            index = trvRezepte.Nodes.Add(menüPunktName, menüPunktName, 0).Index
         End If
 
         trvRezepte.Nodes(index).Nodes.Add(rezeptNode)

@@ -228,7 +228,7 @@ Partial Public Class RecipeViewBase
         End If
     End Sub
 
-    Private Sub cmbQuelle_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles cmbQuelle.MouseUp
+    Private Sub cmbQuelle_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles cmbQuelle.MouseUp
         If Not String.IsNullOrEmpty(cmbQuelle.Tag) AndAlso e.Button = Windows.Forms.MouseButtons.Left AndAlso (Control.ModifierKeys And Keys.Control) > 0 Then
             ' Ctrl+left click opens the URL with the shell's default handler.
             OpenWithShell(cmbQuelle.Tag.ToString)

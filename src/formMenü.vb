@@ -211,11 +211,11 @@ Public Class formMenü
                     MPNode.Name = MPNode.Text
 
                     For Each item As KochbuchLib.MenüRezept In mp.Rezepte
-                        Dim rezeptInKorbuch As KochbuchLib.Rezept = kochbuch.FindRezeptByKey(item.Key)
+                        Dim rezeptImKochbuch As KochbuchLib.Rezept = kochbuch.FindRezeptByKey(item.Key)
                         ' The stored name is refreshed from the cookbook, so a recipe renamed
                         ' there shows its current name. An entry whose key finds no recipe keeps
                         ' its own name.
-                        If rezeptInKorbuch IsNot Nothing Then item.Name = rezeptInKorbuch.Name
+                        If rezeptImKochbuch IsNot Nothing Then item.Name = rezeptImKochbuch.Name
 
                         SetNodeIcon(MPNode.Nodes.Add(item.Name), item.Key)
                     Next item
@@ -897,28 +897,28 @@ Public Class formMenü
         'TreeNode verschieben
         trvRezepte.BeginUpdate()
 
-        Dim NextNode As TreeNode
+        Dim NachbarNode As TreeNode
 
         ' Instead of moving Node itself, the neighbour is detached and reinserted on the other
         ' side, so Node stays in the tree and keeps its selection. Example with A, B, C and Node =
         ' B moving down: C is removed, then inserted at B's index 1, giving A, C, B.
         If Richtung = 1 Then
-            NextNode = Node.NextNode
+            NachbarNode = Node.NextNode
             Node.NextNode.Remove()
             If Node.Parent Is Nothing Then
-                trvRezepte.Nodes.Insert(Node.Index, NextNode)
+                trvRezepte.Nodes.Insert(Node.Index, NachbarNode)
             Else
-                Node.Parent.Nodes.Insert(Node.Index, NextNode)
+                Node.Parent.Nodes.Insert(Node.Index, NachbarNode)
             End If
         Else
-            NextNode = Node.PrevNode
+            NachbarNode = Node.PrevNode
             Node.PrevNode.Remove()
             If Node.Parent Is Nothing Then
                 ' Once the previous node is removed, Node.Index has already dropped by one, so +1
                 ' puts the neighbour directly behind Node.
-                trvRezepte.Nodes.Insert(Node.Index + 1, NextNode)
+                trvRezepte.Nodes.Insert(Node.Index + 1, NachbarNode)
             Else
-                Node.Parent.Nodes.Insert(Node.Index + 1, NextNode)
+                Node.Parent.Nodes.Insert(Node.Index + 1, NachbarNode)
             End If
         End If
 

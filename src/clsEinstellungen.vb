@@ -333,7 +333,7 @@ Public Class clsEinstellungen
     End Property
     Friend Property DruckenBildPosition As EDruckPosition
         Get
-            Return CType(Einstellungen.GetInteger("/Drucken/Bild/Position", 0), EDruckPosition)
+            Return CType(Einstellungen.GetInteger("/Drucken/Bild/Position", CInt(EDruckPosition.RechtsOben)), EDruckPosition)
         End Get
         Set(value As EDruckPosition)
             Einstellungen.PutInteger("/Drucken/Bild/Position", CInt(value))

@@ -103,10 +103,10 @@ Public Class Drucken
             stringFormat.SetTabStops(0, New Single() {e.Graphics.MeasureString(New String("n"c, 16), textFont).Width / 2.1!})
             ' Line height is the height of two lines minus the height of one, which gives the
             ' spacing between lines without the single-line padding.
-            linienHöhe = e.Graphics.MeasureString("WFT" + Environment.NewLine + "WFT", textFont, New SizeF(CSng(e.MarginBounds.Width), CSng(e.MarginBounds.Height))).Height - e.Graphics.MeasureString("WFT", textFont, New SizeF(CSng(e.MarginBounds.Width), CSng(e.MarginBounds.Height))).Height
+            linienHöhe = e.Graphics.MeasureString("WFT" + Environment.NewLine + "WFT", textFont, New SizeF(e.MarginBounds.Width, e.MarginBounds.Height)).Height - e.Graphics.MeasureString("WFT", textFont, New SizeF(e.MarginBounds.Width, e.MarginBounds.Height)).Height
         End If
 
-        PositionY = CSng(e.MarginBounds.Top)
+        PositionY = e.MarginBounds.Top
 
         seitenNummer += 1
 

@@ -580,7 +580,7 @@ Partial Public Class formKochbuch
 
     Public Sub Start() Implements IView.Start
         ' Blocks until the form closes.
-        Application.Run(DirectCast(Me, Form))
+        Application.Run(Me)
     End Sub
 
     Public Sub ErrorMessage(message As String, Optional caption As String = Nothing) Implements IView.ErrorMessage

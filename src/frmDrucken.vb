@@ -89,9 +89,7 @@ Public Class frmDrucken
         If Not cmdDrucken.Enabled Then
             'Default Werte von 2cm für Seitenränder setzen, wenn Drucker zuvor nicht initialisiert war
             Dim intMargin As Integer = PrinterUnitConvert.Convert(200, PrinterUnit.TenthsOfAMillimeter, PrinterUnit.Display)
-            Dim newMargin As Margins = New Margins(intMargin, intMargin, intMargin, intMargin)
-
-            druck.DruckDokument.DefaultPageSettings.Margins = newMargin
+            druck.DruckDokument.DefaultPageSettings.Margins = New Margins(intMargin, intMargin, intMargin, intMargin)
         End If
         cmdDrucken.Enabled = True
         cmdDruckvorschau.Enabled = True

@@ -302,9 +302,9 @@ Partial Public Class formKochbuch
         If schnellSuche Is Nothing OrElse mnuSuchenText.Hinted OrElse mnuSuchenText.Text.Length = 0 Then     ' Schnellsuche aus oder Textbox leer => keine Suche
             StopQuickSearch()
         Else                                                                        ' Schnellsuche aktiviert
-            Dim e1 As New Suchen.SuchEinstellungen
-            e1.SuchString = mnuSuchenText.Text
-            schnellSuche.SuchenAsync(e1)
+            Dim suchOptionen As New Suchen.SuchEinstellungen
+            suchOptionen.SuchString = mnuSuchenText.Text
+            schnellSuche.SuchenAsync(suchOptionen)
         End If
     End Sub                                              ' Suchergebnis wird in anderem Thread ausgewertet => schnellSuche_Completed
 
@@ -565,8 +565,8 @@ End Class
 
 Friend NotInheritable Class ListViewItemComparerKochbuch
     Implements IComparer
-    Private tmp1 As ListViewItem
-    Private tmp2 As ListViewItem
+    Private item1 As ListViewItem
+    Private item2 As ListViewItem
     Friend col As Integer
     Friend Richtung As SortOrder
 
@@ -581,20 +581,20 @@ Friend NotInheritable Class ListViewItemComparerKochbuch
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements System.Collections.IComparer.Compare
         ' Swapping the operands reverses the order without negating the result.
         If Richtung = SortOrder.Descending Then
-            tmp2 = DirectCast(x, ListViewItem)
-            tmp1 = DirectCast(y, ListViewItem)
+            item2 = DirectCast(x, ListViewItem)
+            item1 = DirectCast(y, ListViewItem)
         Else
-            tmp1 = DirectCast(x, ListViewItem)
-            tmp2 = DirectCast(y, ListViewItem)
+            item1 = DirectCast(x, ListViewItem)
+            item2 = DirectCast(y, ListViewItem)
         End If
 
-        Select Case CStr(tmp1.ListView.Columns(col).Tag)
+        Select Case CStr(item1.ListView.Columns(col).Tag)
             ' Columns tagged "RezeptAnzahl" compare numerically, so "10" sorts after "9". Other
             ' columns compare as strings.
             Case "RezeptAnzahl"
-                Return CInt(tmp1.SubItems(col).Text).CompareTo(CInt(tmp2.SubItems(col).Text))
+                Return CInt(item1.SubItems(col).Text).CompareTo(CInt(item2.SubItems(col).Text))
             Case Else
-                Return String.Compare(tmp1.SubItems(col).Text, tmp2.SubItems(col).Text)
+                Return String.Compare(item1.SubItems(col).Text, item2.SubItems(col).Text)
         End Select
     End Function
 

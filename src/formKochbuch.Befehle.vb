@@ -25,18 +25,18 @@ Partial Public Class formKochbuch
             Return
         End If
         'Kategorie auswählen
-        Dim win As Integer = GetKategorieToSelect(categoryKey,
-                                                  recipeKeys,
-                                                  AktuelleKategorieKey)
+        Dim kategorieIndex As Integer = GetKategorieToSelect(categoryKey,
+                                                             recipeKeys,
+                                                             AktuelleKategorieKey)
         ' -1 falls back to the first entry, the "all recipes" item that ÜbersetzeForm labels.
-        If win = -1 Then
+        If kategorieIndex = -1 Then
             cmbKategorien.SelectedIndex = 0
         Else
             ' Remember the scroll position before the category changes, and restore it only if the
             ' list still has that many rows. A shorter list keeps whatever top row it ends up
             ' with.
             Dim topItemIndex As Integer = If(lsvRezepte.TopItem Is Nothing, 0, lsvRezepte.TopItem.Index)
-            cmbKategorien.SelectedIndex = win
+            cmbKategorien.SelectedIndex = kategorieIndex
             If lsvRezepte.Items.Count > topItemIndex Then
                 lsvRezepte.TopItem = lsvRezepte.Items(index:=topItemIndex)
             End If
@@ -407,18 +407,18 @@ Partial Public Class formKochbuch
     End Sub
 
     Private Sub mnuDateiSchreibgeschütztGeöffnet_Click(sender As Object, e As EventArgs) Handles mnuDateiSchreibgeschütztGeöffnet.Click
-        Dim val As Boolean = mnuDateiSchreibgeschütztGeöffnet.Checked
+        Dim schreibgeschützt As Boolean = mnuDateiSchreibgeschütztGeöffnet.Checked
         ' The menu window is closed first only when going to write mode and its MenüsGeändert is
         ' set.
-        If Not val Then
+        If Not schreibgeschützt Then
             If frmMenü IsNot Nothing AndAlso frmMenü.Visible AndAlso frmMenü.MenüsGeändert Then
                 frmMenü.Close()
             End If
         End If
         'Schreibschutz wechseln
-        kochbuch.Reload(Not val)
+        kochbuch.Reload(Not schreibgeschützt)
         ' If FilesReadOnly still equals the old checked state, the switch did not take effect.
-        If kochbuch.FilesReadOnly = val Then
+        If kochbuch.FilesReadOnly = schreibgeschützt Then
             MessageBox.Show(Übersetzen.Translate("NichtSchreibbar"), Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub

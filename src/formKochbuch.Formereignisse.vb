@@ -220,9 +220,9 @@ Partial Public Class formKochbuch
                 Dim now As Date = DateTime.Now
                 ' The fourth Advent is the Sunday on or before Dec 24, so the first Advent is
                 ' 21 days plus Dec 24's weekday number earlier. For example, if Dec 24 is a
-                ' Wednesday (3), v = 24 and the first Advent falls on Nov 30, a Sunday.
-                Dim v As Integer = CInt(New Date(now.Year, 12, 24).DayOfWeek) + 21
-                Dim firstAdvent As Date = New Date(now.Year, 12, 24).AddDays(-v)
+                ' Wednesday (3), daysBack = 24 and the first Advent falls on Nov 30, a Sunday.
+                Dim daysBack As Integer = CInt(New Date(now.Year, 12, 24).DayOfWeek) + 21
+                Dim firstAdvent As Date = New Date(now.Year, 12, 24).AddDays(-daysBack)
                 Dim days As Double = now.Subtract(firstAdvent).TotalDays
                 If (days >= 0 AndAlso days <= 30) Then
                     ' No Advent window is shown on the first day after installation.
@@ -350,12 +350,12 @@ Partial Public Class formKochbuch
 #End Region
 
     Private Sub Aktualisieren()
-        Dim AktuellesRezept As New List(Of Integer)
+        Dim AktuelleRezeptKeys As New List(Of Integer)
         ' Index 0 is the "all recipes" text, and categories follow it.
-        Dim AktuelleKategorie As Integer = cmbKategorien.SelectedIndex
-        If AktuelleKategorie > -1 Then
+        Dim AktuellerKategorieIndex As Integer = cmbKategorien.SelectedIndex
+        If AktuellerKategorieIndex > -1 Then
             For Each rezept As ListViewItem In lsvRezepte.SelectedItems
-                AktuellesRezept.Add(CInt(rezept.Name))
+                AktuelleRezeptKeys.Add(CInt(rezept.Name))
             Next
         End If
 
@@ -372,7 +372,7 @@ Partial Public Class formKochbuch
         cmbKategorien.EndUpdate()
 
         ' -2 lets SelectRecipes work out the category, because the combo was cleared.
-        If AktuelleKategorie > -1 Then SelectRecipes(AktuellesRezept, -2, False) 'Key to be determined in SelectRecipe as no kategorie is selected
+        If AktuellerKategorieIndex > -1 Then SelectRecipes(AktuelleRezeptKeys, -2, False) 'Key to be determined in SelectRecipe as no kategorie is selected
 
     End Sub
     Private Function GetKategorieToSelect(ByVal kategorieKey As Integer, ByVal AlteRezepte As ICollection(Of Integer), ByVal currentKategorieKey As Integer) As Integer
@@ -381,12 +381,12 @@ Partial Public Class formKochbuch
         ' leads to its first category and several lead to "all recipes".
         If currentKategorieKey = 0 OrElse kategorieKey = -1 Then Return 0
 
-        Dim l As Integer = kochbuch.Data.Kategorien.IndexOfKey(kategorieKey)
-        If l > -1 Then Return l + 1 'New categoryKey exists
+        Dim index As Integer = kochbuch.Data.Kategorien.IndexOfKey(kategorieKey)
+        If index > -1 Then Return index + 1 'New categoryKey exists
 
-        l = kochbuch.Data.Kategorien.IndexOfKey(currentKategorieKey)
-        If l = -1 Then Return 0
-        If AlteRezepte.Count = 0 Then Return l + 1
+        index = kochbuch.Data.Kategorien.IndexOfKey(currentKategorieKey)
+        If index = -1 Then Return 0
+        If AlteRezepte.Count = 0 Then Return index + 1
 
         'Alte Rezepte kontrollieren:
         For Each rezeptKey In AlteRezepte
@@ -396,15 +396,15 @@ Partial Public Class formKochbuch
             Select Case recipe?.Kategorien.Contains(currentKategorieKey)
                 Case False 'remember categoryKey for later
                     If AlteRezepte.Count = 1 Then
-                        l = kochbuch.Data.Kategorien.IndexOfKey(recipe.GetFirstCategoryKey)
-                        If l = -1 Then Return 0
-                        Return l + 1
+                        index = kochbuch.Data.Kategorien.IndexOfKey(recipe.GetFirstCategoryKey)
+                        If index = -1 Then Return 0
+                        Return index + 1
                     End If
                     Return 0
             End Select
         Next
 
-        Return l + 1
+        Return index + 1
     End Function
 
     Private Sub cmbKategorien_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbKategorien.SelectedIndexChanged

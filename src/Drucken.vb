@@ -120,10 +120,10 @@ Public Class Drucken
                 druckIndex += 1
             End If
 
-            Dim tmpVerweis As Rezept = kochbuch.FindRezeptByKey(rezeptListe(druckIndex))
+            Dim einRezept As Rezept = kochbuch.FindRezeptByKey(rezeptListe(druckIndex))
 
             If zustandRezept = DruckZustand.Keiner AndAlso restText.Length = 0 Then
-                Dim Bild As Image = LadeBild(tmpVerweis.Bilder)
+                Dim Bild As Image = LadeBild(einRezept.Bilder)
                 Try
                     Dim BildSize As SizeF
                     ' BildSize is computed only for a picture beside the text. Otherwise it
@@ -132,7 +132,7 @@ Public Class Drucken
                         BildSize = ErmittelBildGröße(mdlKochbuch.Einstellungen.DruckenBildPosition, Bild.Size, e.MarginBounds, PositionY)
                     End If
 
-                    If Not HatRezeptNochPlatz(isFirst, tmpVerweis, e.Graphics, e.MarginBounds, BildSize.Height) Then
+                    If Not HatRezeptNochPlatz(isFirst, einRezept, e.Graphics, e.MarginBounds, BildSize.Height) Then
                         ' Steps back so the increment at the top of the loop selects this same
                         ' recipe again on the next page.
                         druckIndex -= 1
@@ -141,24 +141,24 @@ Public Class Drucken
                     End If
 
                     If mdlKochbuch.Einstellungen.DruckenKategorie Then
-                        DruckeKategorien(tmpVerweis, e.Graphics, e.MarginBounds)
+                        DruckeKategorien(einRezept, e.Graphics, e.MarginBounds)
                     End If
 
-                    DruckeÜberschrift(tmpVerweis, e.Graphics, e.MarginBounds)
+                    DruckeÜberschrift(einRezept, e.Graphics, e.MarginBounds)
 
-                    Dim Posy As RectangleF
+                    Dim bildPosition As RectangleF
                     If Bild IsNot Nothing AndAlso mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.RechtsOben Then
                         Dim BildAnzeigePos As New PointF(e.MarginBounds.Right - BildSize.Width, PositionY)
-                        Posy = New RectangleF(BildAnzeigePos, BildSize)
-                        e.Graphics.DrawImage(Bild, Posy)
+                        bildPosition = New RectangleF(BildAnzeigePos, BildSize)
+                        e.Graphics.DrawImage(Bild, bildPosition)
                     Else
                         ' An empty rectangle means no picture beside the text. DruckeTeil then
                         ' uses the full width.
-                        Posy = New RectangleF(0, 0, 0, 0)
+                        bildPosition = New RectangleF(0, 0, 0, 0)
                     End If
 
                     zustandRezept = DruckZustand.Infos
-                    DruckeRezeptRest(tmpVerweis, e.Graphics, e.MarginBounds, Posy)
+                    DruckeRezeptRest(einRezept, e.Graphics, e.MarginBounds, bildPosition)
                 Finally
                     If Bild IsNot Nothing Then
                         Bild.Dispose()
@@ -174,7 +174,7 @@ Public Class Drucken
                 End If
                 ' A continued recipe gets no picture area, because its side picture was drawn
                 ' on the page where the recipe started.
-                DruckeRezeptRest(tmpVerweis, e.Graphics, e.MarginBounds, New RectangleF(0, 0, 0, 0))
+                DruckeRezeptRest(einRezept, e.Graphics, e.MarginBounds, New RectangleF(0, 0, 0, 0))
             End If
 
             ' A section or overflow text is still pending, so this recipe continues on the
@@ -187,7 +187,7 @@ Public Class Drucken
             ' The picture below the recipe is drawn only after all of its text has finished on
             ' this page.
             If mdlKochbuch.Einstellungen.DruckenBildPosition = EDruckPosition.UntenDrunter Then
-                Dim _bild As Image = LadeBild(tmpVerweis.Bilder)
+                Dim _bild As Image = LadeBild(einRezept.Bilder)
                 Try
                     If _bild IsNot Nothing Then
                         Dim BildSize As SizeF = ErmittelBildGröße(mdlKochbuch.Einstellungen.DruckenBildPosition, _bild.Size, e.MarginBounds, PositionY)
@@ -244,11 +244,11 @@ Public Class Drucken
 
         If mdlKochbuch.Einstellungen.DruckenDatum Then
             Dim str As String = DateTime.Now.Date.ToShortDateString()
-            Dim vorheringeGröße As Drawing.SizeF = TextGröße
+            Dim vorherigeGröße As Drawing.SizeF = TextGröße
             TextGröße = gr.MeasureString(str, textFont, New SizeF(marginBounds.Width, linienHöhe + 1), stringFormat)
             ' The date sits to the left of the page number, shifted by twice the page number's
             ' width. Without a page number, that width is zero and the date is right-aligned.
-            gr.DrawString(str, textFont, Drawing.Brushes.Black, New PointF(marginBounds.Right - TextGröße.Width - 2 * vorheringeGröße.Width, PositionY), stringFormat)
+            gr.DrawString(str, textFont, Drawing.Brushes.Black, New PointF(marginBounds.Right - TextGröße.Width - 2 * vorherigeGröße.Width, PositionY), stringFormat)
         End If
 
         ' The header advances by the height of the last measured text. If neither page number
@@ -256,12 +256,12 @@ Public Class Drucken
         PositionY += TextGröße.Height
     End Sub
 
-    Private Sub DruckeKategorien(tmpVerweis As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle)
-        If tmpVerweis.Kategorien.Count = 0 Then
+    Private Sub DruckeKategorien(einRezept As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle)
+        If einRezept.Kategorien.Count = 0 Then
             Return
         End If
 
-        Dim KategorieText As String = kochbuch.GetCategoryNamesJoined(tmpVerweis.Kategorien)
+        Dim KategorieText As String = kochbuch.GetCategoryNamesJoined(einRezept.Kategorien)
         Dim textSize As SizeF = gr.MeasureString(KategorieText, textFont, New SizeF(marginBounds.Width, marginBounds.Height), stringFormat)
         ' Right-aligned by starting the text at the right margin minus its measured width.
         gr.DrawString(KategorieText, textFont, Drawing.Brushes.Black, New RectangleF(marginBounds.Right - textSize.Width, PositionY, marginBounds.Width, marginBounds.Height), stringFormat)
@@ -269,12 +269,12 @@ Public Class Drucken
         PositionY += textSize.Height
     End Sub
 
-    Private Sub DruckeÜberschrift(tmpVerweis As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle)
-        Dim überschriftHöhe As Single = GetÜberschriftSize(tmpVerweis.Name, gr, marginBounds.Width).Height
+    Private Sub DruckeÜberschrift(einRezept As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle)
+        Dim überschriftHöhe As Single = GetÜberschriftSize(einRezept.Name, gr, marginBounds.Width).Height
 
         Dim überschriftStringFormat As New Drawing.StringFormat()
         überschriftStringFormat.Alignment = mdlKochbuch.Einstellungen.DruckenRezeptNamePosition
-        gr.DrawString(tmpVerweis.Name, überschriftFont, Drawing.Brushes.Black, New RectangleF(marginBounds.Left, PositionY, marginBounds.Width, überschriftHöhe), überschriftStringFormat)
+        gr.DrawString(einRezept.Name, überschriftFont, Drawing.Brushes.Black, New RectangleF(marginBounds.Left, PositionY, marginBounds.Width, überschriftHöhe), überschriftStringFormat)
         PositionY += überschriftHöhe
         PositionY += linienHöhe
     End Sub
@@ -284,12 +284,12 @@ Public Class Drucken
     ''' without a space check. The later sections need three free lines; if they are missing,
     ''' the state stays put and the next page resumes at that section.
     ''' </summary>
-    Private Sub DruckeRezeptRest(tmpVerweis As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle, bildPosition As RectangleF)
+    Private Sub DruckeRezeptRest(einRezept As Rezept, gr As Drawing.Graphics, marginBounds As Rectangle, bildPosition As RectangleF)
         Do
             Select Case zustandRezept
                 Case DruckZustand.Infos
                     If mdlKochbuch.Einstellungen.DruckenRezeptInfos Then
-                        DruckeRezeptInfos(tmpVerweis, gr, marginBounds, bildPosition)
+                        DruckeRezeptInfos(einRezept, gr, marginBounds, bildPosition)
                     End If
                     zustandRezept = DruckZustand.Zutaten
                 Case DruckZustand.Zutaten
@@ -297,8 +297,8 @@ Public Class Drucken
                         Exit Do
                     End If
 
-                    If mdlKochbuch.Einstellungen.DruckenZutaten AndAlso tmpVerweis.Zutaten.Trim().Length > 0 Then
-                        DruckeRezeptZutaten(tmpVerweis, gr, marginBounds, bildPosition)
+                    If mdlKochbuch.Einstellungen.DruckenZutaten AndAlso einRezept.Zutaten.Trim().Length > 0 Then
+                        DruckeRezeptZutaten(einRezept, gr, marginBounds, bildPosition)
                     End If
                     zustandRezept = DruckZustand.Zubereitung
                 Case DruckZustand.Zubereitung
@@ -306,8 +306,8 @@ Public Class Drucken
                         Exit Do
                     End If
 
-                    If mdlKochbuch.Einstellungen.DruckenZubereitung AndAlso tmpVerweis.Zubereitung.Trim().Length > 0 Then
-                        If mdlKochbuch.Einstellungen.DruckenZutaten AndAlso tmpVerweis.Zutaten.Length > 0 Then
+                    If mdlKochbuch.Einstellungen.DruckenZubereitung AndAlso einRezept.Zubereitung.Trim().Length > 0 Then
+                        If mdlKochbuch.Einstellungen.DruckenZutaten AndAlso einRezept.Zutaten.Length > 0 Then
                             PositionY += linienHöhe
                             If mdlKochbuch.Einstellungen.DruckenTrennstrich Then
                                 ' The separator sits half a line above the preparation and
@@ -321,7 +321,7 @@ Public Class Drucken
                                 End If
                             End If
                         End If
-                        DruckeRezeptZubereitung(tmpVerweis, gr, marginBounds, bildPosition)
+                        DruckeRezeptZubereitung(einRezept, gr, marginBounds, bildPosition)
                     End If
                     zustandRezept = DruckZustand.Keiner
             End Select
@@ -493,13 +493,13 @@ Public Class Drucken
             restText = Drucktext
         End If
 
-        Dim Neben As New SizeF(marginBounds.Width, marginBounds.Bottom - PositionY)
+        Dim restGröße As New SizeF(marginBounds.Width, marginBounds.Bottom - PositionY)
         ' Clamped so a position already past the bottom margin gives an empty area. No
         ' characters then fit, and all of the text is returned as overflow for the next page.
-        If Neben.Height < 0 Then
-            Neben.Height = 0
+        If restGröße.Height < 0 Then
+            restGröße.Height = 0
         End If
-        restText = DruckeTextInRectangle(restText, New RectangleF(New PointF(marginBounds.Left, PositionY), Neben), gr)
+        restText = DruckeTextInRectangle(restText, New RectangleF(New PointF(marginBounds.Left, PositionY), restGröße), gr)
     End Sub
 
     ''' <summary>

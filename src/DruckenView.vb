@@ -32,25 +32,25 @@ Public Class DruckenView
             DruckDokument.DefaultPageSettings.Margins = MyMargin
             DruckDokument.DefaultPageSettings.Landscape = Einstellungen.DruckenQuer
 
-            Dim myActPaperSourceIndex, myActPaperSizeIndex As Integer
+            Dim paperSourceRawKind, paperSizeRawKind As Integer
 
-            myActPaperSizeIndex = Einstellungen.DruckenPaperSize
+            paperSizeRawKind = Einstellungen.DruckenPaperSize
             ' -1 means no saved paper size; if no size of this printer has the saved RawKind, the
             ' default stays. 0 (Custom) names no size of its own (Mono gives it to most sizes).
-            If myActPaperSizeIndex > 0 Then
+            If paperSizeRawKind > 0 Then
                 For Each MyPaperSize As PaperSize In DruckDokument.PrinterSettings.PaperSizes
-                    If MyPaperSize.RawKind = myActPaperSizeIndex Then
+                    If MyPaperSize.RawKind = paperSizeRawKind Then
                         DruckDokument.DefaultPageSettings.PaperSize = MyPaperSize
                         Exit For
                     End If
                 Next
             End If
 
-            myActPaperSourceIndex = Einstellungen.DruckenPaperSource
+            paperSourceRawKind = Einstellungen.DruckenPaperSource
             ' The same rule applies to the paper source.
-            If myActPaperSourceIndex > -1 Then
+            If paperSourceRawKind > -1 Then
                 For Each MyPaperSource As PaperSource In DruckDokument.PrinterSettings.PaperSources
-                    If MyPaperSource.RawKind = myActPaperSourceIndex Then
+                    If MyPaperSource.RawKind = paperSourceRawKind Then
                         DruckDokument.DefaultPageSettings.PaperSource = MyPaperSource
                         Exit For
                     End If

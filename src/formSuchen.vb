@@ -115,26 +115,26 @@ Public Class formSuchen
     End Sub
 
     Private Sub txtSuchen_TextChanged(sender As Object, e As System.EventArgs) Handles txtSuchen.TextChanged
-        ' Den blocks re-entry. ViewHelper.Sonderzeichen may rewrite txtSuchen.Text, which raises
+        ' Beschäftigt blocks re-entry. ViewHelper.Sonderzeichen may rewrite txtSuchen.Text, which raises
         ' TextChanged again. Finally clears the flag even if the search throws.
-        Static Den As Boolean
+        Static Beschäftigt As Boolean
 
-        If Not Den Then
-            Den = True
+        If Not Beschäftigt Then
+            Beschäftigt = True
             Try
                 ViewHelper.Sonderzeichen(txtSuchen)
 
-                Static Suchenliste As String = String.Empty
+                Static LetzteSuche As String = String.Empty
 
-                Dim temp As String = ModelHelper.NurEinLeer(txtSuchen.Text.Trim)
+                Dim suchText As String = ModelHelper.NurEinLeer(txtSuchen.Text.Trim)
                 ' A search runs only when the trimmed, NurEinLeer-processed text differs from the
                 ' last one searched. Edits that leave it unchanged do not start a new search.
-                If Suchenliste <> temp Then
-                    Suchenliste = temp
+                If LetzteSuche <> suchText Then
+                    LetzteSuche = suchText
                     SuchenStart()
                 End If
             Finally
-                Den = False
+                Beschäftigt = False
             End Try
         End If
     End Sub
@@ -244,7 +244,7 @@ Public Class formSuchen
         End If
     End Sub
 
-    Private Sub cmdFilterHostLeeren_Click(sender As System.Object, e As System.EventArgs) Handles cmdSuchenLeeren.Click
+    Private Sub cmdSuchenLeeren_Click(sender As System.Object, e As System.EventArgs) Handles cmdSuchenLeeren.Click
         Me.txtSuchen.Text = String.Empty
         Me.txtSuchen.Focus()
     End Sub
@@ -355,8 +355,8 @@ Public Class formSuchen
     Private Sub cmdZuDruckliste_Click(sender As System.Object, e As System.EventArgs) Handles cmdZuDruckliste.Click
         Dim lst As New List(Of Integer)(lsvSuchergebnisse.Items.Count)
 
-        For Each i As ListViewItem In lsvSuchergebnisse.Items
-            lst.Add(CInt(i.Name))
+        For Each item As ListViewItem In lsvSuchergebnisse.Items
+            lst.Add(CInt(item.Name))
         Next
 
         Dim anz = kbManager.recipeBox.AddToRecipeBox(lst)

@@ -130,9 +130,9 @@ Public Class frmBilderÜbersicht
             index = 0
         End If
 
-        Using Form As New frmGroßBild(kochbuch)
-            Form.Initialize(Bilder.AsReadOnly(), index)
-            Form.ShowDialog(Me)
+        Using frmGroß As New frmGroßBild(kochbuch)
+            frmGroß.Initialize(Bilder.AsReadOnly(), index)
+            frmGroß.ShowDialog(Me)
         End Using
     End Sub
 

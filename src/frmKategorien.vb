@@ -195,10 +195,10 @@ Public Class frmKategorien
     Private Sub lsvKategorien_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) _
         Handles lsvKategorien.SelectedIndexChanged
         cmdBearbeiten.Enabled = (lsvKategorien.SelectedIndices.Count = 1)
-        Dim b = lsvKategorien.SelectedIndices.Count > 0
-        cmdEntfernen.Enabled = b
-        cmdUnten.Enabled = b
-        cmdOben.Enabled = b
+        Dim anySelected = lsvKategorien.SelectedIndices.Count > 0
+        cmdEntfernen.Enabled = anySelected
+        cmdUnten.Enabled = anySelected
+        cmdOben.Enabled = anySelected
         cmdVereinen.Enabled = (lsvKategorien.SelectedIndices.Count > 1)
 
     End Sub
@@ -281,11 +281,11 @@ Public Class frmKategorien
                                     MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim l As New List(Of Integer)
+                Dim keys As New List(Of Integer)
                 For Each item As ListViewItem In lsvKategorien.SelectedItems
-                    l.Add(CInt(item.Name))
+                    keys.Add(CInt(item.Name))
                 Next
-                kochbuch.ExecuteCommand(New MergeCategories(l, Edit.KategorieName, Edit.KategorieBeschreibung))
+                kochbuch.ExecuteCommand(New MergeCategories(keys, Edit.KategorieName, Edit.KategorieBeschreibung))
             End If
         End Using
     End Sub
@@ -300,7 +300,7 @@ Public Class frmKategorien
 
         ' The top row index is remembered so the scroll position survives the rebuild. It is
         ' restored only if the list is still long enough.
-        Dim i = If(lsvKategorien.TopItem Is Nothing, 0, lsvKategorien.TopItem.Index)
+        Dim topIndex = If(lsvKategorien.TopItem Is Nothing, 0, lsvKategorien.TopItem.Index)
 
 
         ' Selection is kept by key, not by row, so it survives reordering and removals.
@@ -329,8 +329,8 @@ Public Class frmKategorien
         Next
         lsvKategorien.EndUpdate()
 
-        If lsvKategorien.Items.Count > i Then _
-            lsvKategorien.TopItem = lsvKategorien.Items(i)
+        If lsvKategorien.Items.Count > topIndex Then _
+            lsvKategorien.TopItem = lsvKategorien.Items(topIndex)
         If lsvKategorien.SelectedIndices.Count > 0 Then lsvKategorien.SelectedItems(0).EnsureVisible()
 
     End Sub

@@ -182,16 +182,16 @@ Partial Public Class frmMergeConflict
         Dim index As Integer = lsvRezeptTeile.SelectedIndices(0)
         ' Without an origin each box compares a text with itself.
         If rezeptConflict.rezeptOrigin Is Nothing Then
-            dtbÄnderungenLokal.SetDiff(getR(rezeptConflict.rezeptLokal, index), getR(rezeptConflict.rezeptLokal, index))
-            dtbÄnderungenRemote.SetDiff(getR(rezeptConflict.rezeptRemote, index), getR(rezeptConflict.rezeptRemote, index))
+            dtbÄnderungenLokal.SetDiff(GetTeil(rezeptConflict.rezeptLokal, index), GetTeil(rezeptConflict.rezeptLokal, index))
+            dtbÄnderungenRemote.SetDiff(GetTeil(rezeptConflict.rezeptRemote, index), GetTeil(rezeptConflict.rezeptRemote, index))
         Else
-            dtbÄnderungenLokal.SetDiff(getR(rezeptConflict.rezeptOrigin, index), getR(rezeptConflict.rezeptLokal, index))
-            dtbÄnderungenRemote.SetDiff(getR(rezeptConflict.rezeptOrigin, index), getR(rezeptConflict.rezeptRemote, index))
+            dtbÄnderungenLokal.SetDiff(GetTeil(rezeptConflict.rezeptOrigin, index), GetTeil(rezeptConflict.rezeptLokal, index))
+            dtbÄnderungenRemote.SetDiff(GetTeil(rezeptConflict.rezeptOrigin, index), GetTeil(rezeptConflict.rezeptRemote, index))
         End If
 
         ' Setting the text raises TextChanged, which writes the same value back into mergedRezept
         ' for the newly selected part and updates its colour.
-        txt.Text = getR(mergedRezept, index)
+        txt.Text = GetTeil(mergedRezept, index)
         ' Zutaten and Zubereitung are always multi-line. The other parts are multi-line only while
         ' they are marked as conflicting.
         If index = 1 OrElse index = 2 Then
@@ -208,7 +208,7 @@ Partial Public Class frmMergeConflict
     ''' <param name="rezept">Rezept</param>
     ''' <param name="teil">Nummer des gewünschten Teils</param>
     ''' <returns>Entsprechendes Rezeptteil</returns>
-    Private Shared Function getR(ByVal rezept As Rezept, ByVal teil As Integer) As String
+    Private Shared Function GetTeil(ByVal rezept As Rezept, ByVal teil As Integer) As String
         ' The index order must match the list items in the Designer and the Select Case in
         ' txt_TextChanged. Any index outside 0 to 7 returns Nothing.
         Select Case teil
@@ -313,20 +313,20 @@ Partial Public Class frmMergeConflict
     Private Sub cmdResolve_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdResolve.Click
         ' Holds the index of the first conflicting part that still contains a conflict marker, or
         ' -1 when there is none.
-        Dim firstUnchecked As Integer = -1
+        Dim firstUnresolved As Integer = -1
 
         For i As Integer = 0 To lsvRezeptTeile.Items.Count - 1 Step 1
             If lsvRezeptTeile.Items.Item(i).Checked Then
-                Dim t As String = getR(mergedRezept, i)
+                Dim t As String = GetTeil(mergedRezept, i)
                 If t.Contains("{{|") OrElse t.Contains("|}}") Then
-                    firstUnchecked = i
+                    firstUnresolved = i
                     Exit For
                 End If
             End If
         Next
 
         ' The user may save while markers remain. Answering No returns to editing.
-        If firstUnchecked > -1 AndAlso MessageBox.Show(Übersetzen.Translate("KonfliktNichtAufgelöst", "{{|"), Übersetzen.Translate("KonfliktLösen"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
+        If firstUnresolved > -1 AndAlso MessageBox.Show(Übersetzen.Translate("KonfliktNichtAufgelöst", "{{|"), Übersetzen.Translate("KonfliktLösen"), MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
             Return
         End If
 

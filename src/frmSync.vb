@@ -290,7 +290,7 @@ Public Class frmSync
         OpenWithShell("https://www.rezeptsync.example/xx/kochbuch/syncro")
     End Sub
 
-    Private Sub txtEmail_TextChanged(sender As Object, e As EventArgs) Handles txtNewEmail.TextChanged
+    Private Sub txtNewEmail_TextChanged(sender As Object, e As EventArgs) Handles txtNewEmail.TextChanged
         cmdStartNeu.Enabled = chkAGB.Checked And txtNewEmail.Text.Trim.Length > 0
     End Sub
 

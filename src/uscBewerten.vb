@@ -77,9 +77,9 @@ Public Class uscBewerten
         Get
             Return XSchwarz
         End Get
-        Set(ByVal XBild As Image)
-            If Me.XBild IsNot XBild Then
-                XSchwarz = XBild
+        Set(ByVal value As Image)
+            If Me.XBild IsNot value Then
+                XSchwarz = value
                 ' The gray X is only derived from a non-Nothing image.
                 XGrau = If(XSchwarz Is Nothing, Nothing, KochbuchLib.ThumbnailImageCreator.LightenImage(XSchwarz))
                 AlignImages()
@@ -92,9 +92,9 @@ Public Class uscBewerten
         Get
             Return Bild
         End Get
-        Set(ByVal Bild As Image)
-            If Me.Bild IsNot Bild Then
-                Me.Bild = Bild
+        Set(ByVal value As Image)
+            If Me.Bild IsNot value Then
+                Me.Bild = value
                 If Me.Bild IsNot Nothing Then
                     GrauBild = KochbuchLib.ThumbnailImageCreator.GrayScale(Me.Bild)
                     DunkelBild = KochbuchLib.ThumbnailImageCreator.DarkenImage(Me.Bild)
@@ -138,8 +138,8 @@ Public Class uscBewerten
             ' Only blocks mouse and keyboard input. SterneZahl can still be set in code.
             Return rReadonly
         End Get
-        Set(ByVal rReadonly As Boolean)
-            Me.rReadonly = rReadonly
+        Set(ByVal value As Boolean)
+            Me.rReadonly = value
         End Set
     End Property
     ''' <summary>
@@ -218,10 +218,10 @@ Public Class uscBewerten
         Get
             Return sSterneZahl
         End Get
-        Set(ByVal SterneZahl As Integer)
+        Set(ByVal value As Integer)
             ' Clamped to 0..NumberOfStars. SterneChanged is raised only for user input, never
             ' here.
-            sSterneZahl = SterneZahl
+            sSterneZahl = value
             If sSterneZahl < 0 Then
                 sSterneZahl = 0
             End If
@@ -262,7 +262,7 @@ Public Class uscBewerten
 
     Private Sub uscBewerten_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If Not rReadonly Then
-            Dim tmpSterneZahl As Integer = sSterneZahl
+            Dim alteSterneZahl As Integer = sSterneZahl
             If e.KeyCode = Windows.Forms.Keys.Left OrElse e.KeyCode = Windows.Forms.Keys.Down Then
                 ' Uses the property, so the value stays inside the range. At a limit nothing
                 ' changes and no event is raised.
@@ -272,7 +272,7 @@ Public Class uscBewerten
                 Me.SterneZahl += 1
                 e.Handled = True
             End If
-            If tmpSterneZahl <> sSterneZahl Then
+            If alteSterneZahl <> sSterneZahl Then
                 RaiseEvent SterneChanged(sSterneZahl)
             End If
         End If

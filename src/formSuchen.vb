@@ -347,7 +347,7 @@ Public Class formSuchen
     End Sub
 
     Private Sub lsvSuchergebnisse_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles lsvSuchergebnisse.KeyPress
-        If (e.KeyChar = Chr(13) OrElse e.KeyChar = Chr(32)) AndAlso Owner IsNot Nothing Then
+        If (e.KeyChar = ControlChars.Cr OrElse e.KeyChar = Chr(32)) AndAlso Owner IsNot Nothing Then
             Owner.Activate()
         End If
     End Sub

@@ -118,17 +118,17 @@ Public Class uscBewerten
                     picBilder(idx).Size = Bild.Size
                     ' Example: X 10 wide and 16x16 stars with 5 stars puts star 1 at 12 and star 5
                     ' at 84. The control is 102 wide.
-                    picBilder(idx).Location = New Point(XSchwarz.Width + 2 + (idx - 1) * (Bild.Width + 2), 0)
+                    picBilder(idx).Location = New Point(XSchwarz.Width + innerMargin + (idx - 1) * (Bild.Width + innerMargin), 0)
                 Next idx
-                Me.Size = New Size(XSchwarz.Width + 2 + (picBilder.Length - 1) * (Bild.Width + 2), Bild.Height)
+                Me.Size = New Size(XSchwarz.Width + innerMargin + (picBilder.Length - 1) * (Bild.Width + innerMargin), Bild.Height)
             Else
                 ' Without an X image its box takes no room, so it covers no star.
                 picBilder(0).Size = Size.Empty
                 For idx = 1 To picBilder.GetUpperBound(0)
                     picBilder(idx).Size = Bild.Size
-                    picBilder(idx).Location = New Point((idx - 1) * (Bild.Width + 2), 0)
+                    picBilder(idx).Location = New Point((idx - 1) * (Bild.Width + innerMargin), 0)
                 Next idx
-                Me.Size = New Size((picBilder.Length - 1) * (Bild.Width + 2), Bild.Height)
+                Me.Size = New Size((picBilder.Length - 1) * (Bild.Width + innerMargin), Bild.Height)
             End If
         End If
     End Sub

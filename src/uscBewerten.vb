@@ -77,9 +77,9 @@ Public Class uscBewerten
         Get
             Return XSchwarz
         End Get
-        Set(ByVal XBild As Image)
-            If Me.XBild IsNot XBild Then
-                XSchwarz = XBild
+        Set(ByVal value As Image)
+            If Me.XBild IsNot value Then
+                XSchwarz = value
                 ' The gray X is only derived from a non-Nothing image.
                 XGrau = If(XSchwarz Is Nothing, Nothing, KochbuchLib.ThumbnailImageCreator.LightenImage(XSchwarz))
                 AlignImages()
@@ -92,9 +92,9 @@ Public Class uscBewerten
         Get
             Return Bild
         End Get
-        Set(ByVal Bild As Image)
-            If Me.Bild IsNot Bild Then
-                Me.Bild = Bild
+        Set(ByVal value As Image)
+            If Me.Bild IsNot value Then
+                Me.Bild = value
                 If Me.Bild IsNot Nothing Then
                     GrauBild = KochbuchLib.ThumbnailImageCreator.GrayScale(Me.Bild)
                     DunkelBild = KochbuchLib.ThumbnailImageCreator.DarkenImage(Me.Bild)
@@ -118,17 +118,17 @@ Public Class uscBewerten
                     picBilder(idx).Size = Bild.Size
                     ' Example: X 10 wide and 16x16 stars with 5 stars puts star 1 at 12 and star 5
                     ' at 84. The control is 102 wide.
-                    picBilder(idx).Location = New Point(XSchwarz.Width + 2 + (idx - 1) * (Bild.Width + 2), 0)
+                    picBilder(idx).Location = New Point(XSchwarz.Width + innerMargin + (idx - 1) * (Bild.Width + innerMargin), 0)
                 Next idx
-                Me.Size = New Size(XSchwarz.Width + 2 + (picBilder.Length - 1) * (Bild.Width + 2), Bild.Height)
+                Me.Size = New Size(XSchwarz.Width + innerMargin + (picBilder.Length - 1) * (Bild.Width + innerMargin), Bild.Height)
             Else
                 ' Without an X image its box takes no room, so it covers no star.
                 picBilder(0).Size = Size.Empty
                 For idx = 1 To picBilder.GetUpperBound(0)
                     picBilder(idx).Size = Bild.Size
-                    picBilder(idx).Location = New Point((idx - 1) * (Bild.Width + 2), 0)
+                    picBilder(idx).Location = New Point((idx - 1) * (Bild.Width + innerMargin), 0)
                 Next idx
-                Me.Size = New Size((picBilder.Length - 1) * (Bild.Width + 2), Bild.Height)
+                Me.Size = New Size((picBilder.Length - 1) * (Bild.Width + innerMargin), Bild.Height)
             End If
         End If
     End Sub
@@ -138,8 +138,8 @@ Public Class uscBewerten
             ' Only blocks mouse and keyboard input. SterneZahl can still be set in code.
             Return rReadonly
         End Get
-        Set(ByVal rReadonly As Boolean)
-            Me.rReadonly = rReadonly
+        Set(ByVal value As Boolean)
+            Me.rReadonly = value
         End Set
     End Property
     ''' <summary>
@@ -218,10 +218,10 @@ Public Class uscBewerten
         Get
             Return sSterneZahl
         End Get
-        Set(ByVal SterneZahl As Integer)
+        Set(ByVal value As Integer)
             ' Clamped to 0..NumberOfStars. SterneChanged is raised only for user input, never
             ' here.
-            sSterneZahl = SterneZahl
+            sSterneZahl = value
             If sSterneZahl < 0 Then
                 sSterneZahl = 0
             End If
@@ -262,7 +262,7 @@ Public Class uscBewerten
 
     Private Sub uscBewerten_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If Not rReadonly Then
-            Dim tmpSterneZahl As Integer = sSterneZahl
+            Dim alteSterneZahl As Integer = sSterneZahl
             If e.KeyCode = Windows.Forms.Keys.Left OrElse e.KeyCode = Windows.Forms.Keys.Down Then
                 ' Uses the property, so the value stays inside the range. At a limit nothing
                 ' changes and no event is raised.
@@ -272,7 +272,7 @@ Public Class uscBewerten
                 Me.SterneZahl += 1
                 e.Handled = True
             End If
-            If tmpSterneZahl <> sSterneZahl Then
+            If alteSterneZahl <> sSterneZahl Then
                 RaiseEvent SterneChanged(sSterneZahl)
             End If
         End If

@@ -168,7 +168,7 @@ Module mdlKochbuch
         Try
             ' Each NotSupportedException drops the newest protocol and retries, so the last
             ' fallback always sets plain Tls.
-            ServicePointManager.SecurityProtocol = CType(12288, SecurityProtocolType) Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls13 Or SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls
         Catch ex As NotSupportedException
             Try
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls

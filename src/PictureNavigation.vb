@@ -190,7 +190,7 @@ Public Class PictureNavigation
 
         ' With Width 564, X below 112.8 is Left and X above 451.2 is Right, if that arrow is
         ' visible.
-        Dim relativePosition As Double = CDbl(location.X) / CDbl(Me.Width)
+        Dim relativePosition As Double = location.X / Me.Width
         If relativePosition < 0.2 AndAlso picRightArrow.Visible Then
             Return MouseRegion.Left
         ElseIf relativePosition > 0.8 AndAlso picLeftArrow.Visible Then

@@ -67,8 +67,7 @@ Public Class RecipeView
             MyBase.Kochbuch = value
 
             If mKochbuch IsNot Nothing AndAlso mKochbuch.Data IsNot Nothing Then
-                Dim sources = mKochbuch.Data.GetListOfRecipeSources()
-                FillSourcesAutoCompleteList(sources)
+                FillSourcesAutoCompleteList(mKochbuch.Data.GetListOfRecipeSources())
                 SetCategories(mKochbuch.Data.Kategorien)
             End If
 

@@ -37,8 +37,7 @@ Public Class frmDruckliste
 
         For Each objrezept As Object In lstDruckliste.Items
             ' Only SetRezeptListe adds items, so every item is a Rezept.
-            Dim rezept As Rezept = DirectCast(objrezept, Rezept)
-            liste.Add(rezept)
+            liste.Add(DirectCast(objrezept, Rezept))
         Next
 
         Return liste

@@ -68,8 +68,7 @@ Public Class frmExport
         ' Called from the worker thread, so it re-enters itself through Invoke before touching any
         ' control.
         If Me.InvokeRequired Then
-            Dim Delegate_EndExport As New dEndExport(AddressOf EndExport)
-            Me.Invoke(Delegate_EndExport, New Object() {Fehler})
+            Me.Invoke(New dEndExport(AddressOf EndExport), New Object() {Fehler})
         Else
             pgbExport.Visible = False
             Me.Enabled = True

@@ -100,8 +100,7 @@ Public Class frmExportLatex
         ' When called from the export thread, this re-enters itself on the UI thread before
         ' touching any controls.
         If InvokeRequired Then
-            Dim d As New dEndExport(AddressOf EndExport)
-            Invoke(d, New Object() {Fehler})
+            Invoke(New dEndExport(AddressOf EndExport), New Object() {Fehler})
             Exit Sub
         End If
 

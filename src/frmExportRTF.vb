@@ -127,8 +127,7 @@ Public Class frmExportRTF
     ''' </summary>
     Private Sub EndExport(ByVal Fehler As String)
         If InvokeRequired Then
-            Dim d As New dEndExport(AddressOf EndExport)
-            Invoke(d, New Object() {Fehler})
+            Invoke(New dEndExport(AddressOf EndExport), New Object() {Fehler})
         Else
             pgbExport.Visible = False
             Enabled = True

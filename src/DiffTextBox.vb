@@ -17,7 +17,7 @@ Public Class DiffTextBox
         tText1 = text1
         tText2 = text2
 
-        Dim Line As List(Of Line) = diff.diff
+        Dim Lines As List(Of Line) = diff.diff
         Dim i As Integer, j As Integer
         Dim Color As Color
         Dim sBlack As Color = Drawing.Color.Black
@@ -33,9 +33,9 @@ Public Class DiffTextBox
         ' Mono keeps the colours only when the box already has its window handle.
         Dim handle As IntPtr = rtfDiff.Handle
 
-        For i = 0 To Line.Count - 1
-            For j = 0 To Line(i).Parts.Count - 1
-                Select Case Line(i).Parts(j).Typ
+        For i = 0 To Lines.Count - 1
+            For j = 0 To Lines(i).Parts.Count - 1
+                Select Case Lines(i).Parts(j).Typ
                     Case LineTyp.Equal
                         Color = sBlack
                         Style = FontStyle.Regular
@@ -57,7 +57,7 @@ Public Class DiffTextBox
                 ' font is derived from the current one, so only the style changes.
                 rtfDiff.SelectionFont = New Font(rtfDiff.SelectionFont, Style)
                 rtfDiff.SelectionColor = Color
-                rtfDiff.AppendText(Line(i).Parts(j).Text)
+                rtfDiff.AppendText(Lines(i).Parts(j).Text)
             Next
 
             ' A line break follows every line, the last one too.

@@ -97,7 +97,7 @@ Public Class frmDeletedRecipes
         End If
     End Sub
 
-    Private Sub ListView1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lsvRecipes.SelectedIndexChanged
+    Private Sub lsvRecipes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lsvRecipes.SelectedIndexChanged
         If lsvRecipes.SelectedItems.Count <> 1 Then
             recipeView.Recipe = Nothing
         Else

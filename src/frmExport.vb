@@ -139,8 +139,8 @@ Public Class frmExport
         ExportBilderGröße = ExportBilder.GetPictureSize(False)
         ' 2^20 bytes is one MB, so 3,145,728 bytes shows as 3.
         chkBilder.Text = Übersetzen.Translate("BilderExportieren", Math.Round(ExportBilderGröße/2 ^ 20, 2).ToString)
-        For Each ZeileGBN As String In Einstellungen.ExportLetztePfadeREZE
-            cmbDatei.Items.Add(ZeileGBN)
+        For Each Pfad As String In Einstellungen.ExportLetztePfadeREZE
+            cmbDatei.Items.Add(Pfad)
         Next
         If cmbDatei.Items.Count > 0 Then
             If AuswahlRezepte IsNot Nothing AndAlso AuswahlRezepte.Count = 1 Then

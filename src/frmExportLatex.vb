@@ -125,7 +125,7 @@ Public Class frmExportLatex
         End If
     End Sub
 
-    Private Sub txtDatei_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDatei.Validated
+    Private Sub cmbDatei_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDatei.Validated
         ' Forces the extension, so "rezepte" or "rezepte.txt" both become "rezepte.tex".
         cmbDatei.Text = Path.ChangeExtension(cmbDatei.Text, ".tex")
     End Sub

@@ -154,7 +154,7 @@ Public Class frmExportRTF
         End If
     End Sub
 
-    Private Sub txtDatei_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDatei.Validated
+    Private Sub cmbDatei_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDatei.Validated
         ' Forces the .rtf extension, so "Kuchen.txt" becomes "Kuchen.rtf".
         cmbDatei.Text = IO.Path.ChangeExtension(cmbDatei.Text, ".rtf")
     End Sub

@@ -150,7 +150,7 @@ Public Class frmGroßBild
 
 		End If
 	End Sub
-	Private Sub picVorschau_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseDown
+	Private Sub navigation_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseDown
 		' Stores the grab point in picture coordinates, so during a move e.X minus this value is
 		' the picture's new left edge.
 		mouseDownPos = New Point(0 - picVorschau.Left + e.X, 0 - picVorschau.Top + e.Y)
@@ -158,7 +158,7 @@ Public Class frmGroßBild
 		ignoreNextMouseClick = False
 	End Sub
 
-	Private Sub picVorschau_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseMove
+	Private Sub navigation_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseMove
 		If mouseDownPos.HasValue Then
 			' Any drag sets this flag, so the mouse click that ends the drag is swallowed once by
 			' the next arrow or close handler and does not page or close.
@@ -171,7 +171,7 @@ Public Class frmGroßBild
 		End If
 	End Sub
 
-	Private Sub picVorschau_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseUp
+	Private Sub navigation_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles navigation.MouseUp
 		mouseDownPos = Nothing
 	End Sub
 

@@ -210,9 +210,9 @@ Public Class BilderTests
                 Aufrufen(groß, "picVorschau_MouseWheel", bild, New MouseEventArgs(MouseButtons.None, 0, 100, 100, 120))
                 Assert.Equal(CInt(breite * 1.2), bild.Width)
                 Dim navigation = Feld(Of PictureNavigation)(groß, "navigation")
-                Aufrufen(groß, "picVorschau_MouseDown", navigation, New MouseEventArgs(MouseButtons.Left, 1, 300, 300, 0))
-                Aufrufen(groß, "picVorschau_MouseMove", navigation, New MouseEventArgs(MouseButtons.Left, 0, 290, 280, 0))
-                Aufrufen(groß, "picVorschau_MouseUp", navigation, New MouseEventArgs(MouseButtons.Left, 1, 290, 280, 0))
+                Aufrufen(groß, "navigation_MouseDown", navigation, New MouseEventArgs(MouseButtons.Left, 1, 300, 300, 0))
+                Aufrufen(groß, "navigation_MouseMove", navigation, New MouseEventArgs(MouseButtons.Left, 0, 290, 280, 0))
+                Aufrufen(groß, "navigation_MouseUp", navigation, New MouseEventArgs(MouseButtons.Left, 1, 290, 280, 0))
                 Assert.True(bild.Left < 0 AndAlso bild.Top < 0)
 
                 ' The click that ends the drag does not page; the next one does.

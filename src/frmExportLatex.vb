@@ -100,8 +100,7 @@ Public Class frmExportLatex
         ' When called from the export thread, this re-enters itself on the UI thread before
         ' touching any controls.
         If InvokeRequired Then
-            Dim d As New dEndExport(AddressOf EndExport)
-            Invoke(d, New Object() {Fehler})
+            Invoke(New dEndExport(AddressOf EndExport), New Object() {Fehler})
             Exit Sub
         End If
 
@@ -126,7 +125,7 @@ Public Class frmExportLatex
         End If
     End Sub
 
-    Private Sub txtDatei_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDatei.Validated
+    Private Sub cmbDatei_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles cmbDatei.Validated
         ' Forces the extension, so "rezepte" or "rezepte.txt" both become "rezepte.tex".
         cmbDatei.Text = Path.ChangeExtension(cmbDatei.Text, ".tex")
     End Sub

@@ -127,8 +127,7 @@ Public Class frmExportRTF
     ''' </summary>
     Private Sub EndExport(ByVal Fehler As String)
         If InvokeRequired Then
-            Dim d As New dEndExport(AddressOf EndExport)
-            Invoke(d, New Object() {Fehler})
+            Invoke(New dEndExport(AddressOf EndExport), New Object() {Fehler})
         Else
             pgbExport.Visible = False
             Enabled = True
@@ -155,7 +154,7 @@ Public Class frmExportRTF
         End If
     End Sub
 
-    Private Sub txtDatei_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDatei.Validated
+    Private Sub cmbDatei_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbDatei.Validated
         ' Forces the .rtf extension, so "Kuchen.txt" becomes "Kuchen.rtf".
         cmbDatei.Text = IO.Path.ChangeExtension(cmbDatei.Text, ".rtf")
     End Sub

@@ -123,17 +123,17 @@ Public Class ControlImage
         End Set
     End Property
 
-    Private Sub cmdBildZurück_Click() Handles navigation.LeftClicked
+    Private Sub navigation_LeftClicked() Handles navigation.LeftClicked
         Me.aAktuellesBild -= 1
         Me.BildAnzeigen(False)
     End Sub
 
-    Private Sub cmdBildVor_Click() Handles navigation.RightClicked
+    Private Sub navigation_RightClicked() Handles navigation.RightClicked
         Me.aAktuellesBild += 1
         Me.BildAnzeigen(False)
     End Sub
 
-    Private Sub picVorschau_Click() Handles navigation.CloseClicked
+    Private Sub navigation_CloseClicked() Handles navigation.CloseClicked
         'Großes Bild anzeigen
         Using frmGroß As New frmGroßBild(Me.Kochbuch)
             ' The large view gets a read-only wrapper, so it cannot change this list.
@@ -182,7 +182,7 @@ Public Class ControlImage
 
         Try
             ' Failure to set the last folder is ignored and the dialog opens anyway.
-            Me.ofdÖffnen.InitialDirectory = Einstellungen.LetzerBilderOrdner
+            Me.ofdÖffnen.InitialDirectory = Einstellungen.LetzterBilderOrdner
         Catch : End Try
 
         Me.ofdÖffnen.Multiselect = True
@@ -207,7 +207,7 @@ Public Class ControlImage
             Next
 
             'Pfad sichern
-            Einstellungen.LetzerBilderOrdner = IO.Path.GetDirectoryName(Me.ofdÖffnen.FileName)
+            Einstellungen.LetzterBilderOrdner = IO.Path.GetDirectoryName(Me.ofdÖffnen.FileName)
             Einstellungen.Speichern()
 
             Me.ofdÖffnen.InitialDirectory = String.Empty

@@ -706,7 +706,7 @@ Public Class clsEinstellungen
     ''' <summary>
     ''' Gibt den Pfad des letzen Ordners zurück in welchem ein Rezeptbild ausgesucht wurde
     ''' </summary>
-    Friend Property LetzerBilderOrdner As String
+    Friend Property LetzterBilderOrdner As String
         Get
             ' The default is the user's pictures folder until a folder has been chosen.
             Return Einstellungen.GetString("/LetzterBilderOrdner", IO.Path.GetFullPath(Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)))

@@ -147,7 +147,6 @@ Partial Public Class formKochbuch
             PopupDeleted.LabelText = Übersetzen.Translate("RecipesDeleted", lsvRezepte.SelectedItems.Count)
         End If
         '"Löschen" drücken
-        Dim SelectedIndex As Integer = lsvRezepte.SelectedIndices(0)
         Dim rkeys As List(Of Integer) = holeAusgewählteRezeptKeys()
         kochbuch.ExecuteCommand(New KochbuchLib.RemoveRecipes(rkeys,
                                                               Sub(success)

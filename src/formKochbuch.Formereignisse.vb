@@ -166,7 +166,7 @@ Partial Public Class formKochbuch
             If kochbuch.FilesReadOnly AndAlso frmMenü.MenüsGeändert Then
                 frmMenü.Close()
             Else
-                frmMenü.SchreigeschütztÄndern(isReadOnly)
+                frmMenü.SchreibgeschütztÄndern(isReadOnly)
             End If
         End If
 
@@ -233,8 +233,8 @@ Partial Public Class formKochbuch
                         ' Y*10+3 for the third Advent of year Y, so the same Advent is not
                         ' offered again in the same year.
                         If einstellungen.Advent < (now.Year * 10 + advent) Then
-                            Dim newAdvent As New frmAdvent
-                            newAdvent.ShowIfOnline(Me, advent)
+                            Dim syncHinweis As New frmAdvent
+                            syncHinweis.ShowIfOnline(Me, advent)
                         End If
                     End If
                 End If
@@ -247,8 +247,8 @@ Partial Public Class formKochbuch
                 Dim now As DateTime = DateTime.Now
 
                 If now.CompareTo(nextInfo) >= 0 Then
-                    Dim newAdvent As New frmAdvent
-                    newAdvent.ShowIfOnline(Me, "syncro_info")
+                    Dim syncHinweis As New frmAdvent
+                    syncHinweis.ShowIfOnline(Me, "syncro_info")
 
                     ' Advance past every due date already reached, so several missed hints
                     ' result in only one window.
@@ -510,7 +510,7 @@ Partial Public Class formKochbuch
     End Sub
 
 #Region " Drag and Drop "
-    Private Sub lstRezepte_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lsvRezepte.MouseDown
+    Private Sub lsvRezepte_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lsvRezepte.MouseDown
         ' An empty point marks a press outside any item, so MouseMove starts no drag.
         If lsvRezepte.GetItemAt(e.X, e.Y) IsNot Nothing Then
             DragPunkt = e.Location

@@ -53,7 +53,7 @@ Public Class formMenü
         ÜbersetzeForm()
 
 
-        SchreigeschütztÄndern(schreibgeschützt)
+        SchreibgeschütztÄndern(schreibgeschützt)
         Neuladen(kochbuch)
     End Sub
 
@@ -119,7 +119,7 @@ Public Class formMenü
 
     End Sub
 
-    Friend Sub SchreigeschütztÄndern(ByVal schreibgeschützt As Boolean)
+    Friend Sub SchreibgeschütztÄndern(ByVal schreibgeschützt As Boolean)
         Me.schreibgeschützt = schreibgeschützt
 
         If schreibgeschützt Then

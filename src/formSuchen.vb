@@ -16,7 +16,7 @@ Public Class formSuchen
     Private view As IView
     Private ReadOnly selectRecipe As SelectRecipeDelegate
 
-    Public Delegate Sub SelectRecipeDelegate(recipeKey As Integer, searchPatten As String)
+    Public Delegate Sub SelectRecipeDelegate(recipeKey As Integer, searchPattern As String)
 
     Private Sub SuchenStart(Optional UseThread As Boolean = True)
         If Not Nichtsuchen Then
@@ -95,12 +95,12 @@ Public Class formSuchen
         lblGefunden.Text = Übersetzen.Translate("GefundeneRezepte", lsvSuchergebnisse.Items.Count.ToString)
     End Sub
 
-    Private Sub lstSuchErgebnisse_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lsvSuchergebnisse.MouseDown
+    Private Sub lsvSuchergebnisse_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lsvSuchergebnisse.MouseDown
         DragX = e.X
         DragY = e.Y
     End Sub
 
-    Private Sub lstSuchErgebnisse_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lsvSuchergebnisse.MouseMove
+    Private Sub lsvSuchergebnisse_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lsvSuchergebnisse.MouseMove
         If e.Button = Windows.Forms.MouseButtons.Left AndAlso lsvSuchergebnisse.SelectedIndices.Count > 0 Then
             ' Dragging starts only after the pointer moves past the threshold from the MouseDown
             ' point. The payload is an Integer array holding one recipe key.
@@ -347,7 +347,7 @@ Public Class formSuchen
     End Sub
 
     Private Sub lsvSuchergebnisse_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles lsvSuchergebnisse.KeyPress
-        If (e.KeyChar = ControlChars.Cr OrElse e.KeyChar = Chr(32)) AndAlso Owner IsNot Nothing Then
+        If (e.KeyChar = ControlChars.Cr OrElse e.KeyChar = " "c) AndAlso Owner IsNot Nothing Then
             Owner.Activate()
         End If
     End Sub

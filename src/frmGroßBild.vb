@@ -35,7 +35,7 @@ Public Class frmGroßBild
 		End If
 	End Sub
 
-	Private Sub picClose_Click() Handles navigation.CloseClicked
+	Private Sub navigation_CloseClicked() Handles navigation.CloseClicked
 		If ignoreNextMouseClick = True Then
 			ignoreNextMouseClick = False
 			Return

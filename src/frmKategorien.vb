@@ -112,7 +112,7 @@ Public Class frmKategorien
     ''' <summary>
     ''' Compares displayed names case-insensitively and returns -1 when no row matches.
     ''' </summary>
-    Private Function KatgorieIndexOf(ByVal Name As String) As Integer
+    Private Function KategorieIndexOf(ByVal Name As String) As Integer
         Name = Name.ToLower
         For i = 0 To lsvKategorien.Items.Count - 1
             If lsvKategorien.Items(i).Text.ToLower = Name Then Return i
@@ -152,7 +152,7 @@ Public Class frmKategorien
             ' direction: 1 becomes 2 and 2 becomes 1.
             Richtung = CType(Richtung Mod 2 + 1, SortOrder)
         Else
-            Column = CByte(e.Column)
+            Column = e.Column
             Richtung = SortOrder.Ascending
         End If
         Me.lsvKategorien.ListViewItemSorter = New ListViewItemComparerKochbuch(Column, Richtung)
@@ -273,7 +273,7 @@ Public Class frmKategorien
         Using Edit As New frmKategorieNameBearbeiten(sbName.ToString, sbBeschreibung.ToString)
             Edit.Text = Übersetzen.Translate("KategorienVereinen")
             If Edit.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Dim index = KatgorieIndexOf(Edit.KategorieName)
+                Dim index = KategorieIndexOf(Edit.KategorieName)
                 ' A clash counts only with a category outside the selection. Taking one of the
                 ' merged names is allowed.
                 If index > -1 AndAlso Not lsvKategorien.SelectedIndices.Contains(index) Then

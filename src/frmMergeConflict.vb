@@ -76,8 +76,6 @@ Partial Public Class frmMergeConflict
             Return
         End If
 
-        rezeptConflict.rezeptOrigin = rezeptConflict.rezeptOrigin
-
         ' A reload may have ended the conflict of a part, so every mark is set anew.
         For Each teil As ListViewItem In lsvRezeptTeile.Items
             teil.Checked = False
@@ -315,7 +313,7 @@ Partial Public Class frmMergeConflict
         ' -1 when there is none.
         Dim firstUnresolved As Integer = -1
 
-        For i As Integer = 0 To lsvRezeptTeile.Items.Count - 1 Step 1
+        For i As Integer = 0 To lsvRezeptTeile.Items.Count - 1
             If lsvRezeptTeile.Items.Item(i).Checked Then
                 Dim t As String = GetTeil(mergedRezept, i)
                 If t.Contains("{{|") OrElse t.Contains("|}}") Then

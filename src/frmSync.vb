@@ -220,8 +220,8 @@ Public Class frmSync
     End Sub
 
     Dim PreferredHeight As Integer
-    Private Sub GrowHeightTo(heigth As Integer)
-        PreferredHeight = heigth
+    Private Sub GrowHeightTo(height As Integer)
+        PreferredHeight = height
         tmrHeight.Start()
         ' Takes the first step right away instead of waiting for the first 30 ms tick.
         tmrHeight_Tick(Nothing, Nothing)
@@ -234,19 +234,19 @@ Public Class frmSync
     ''' </summary>
     Private Sub tmrHeight_Tick(sender As Object, e As EventArgs) Handles tmrHeight.Tick
         Dim heightLeft = PreferredHeight - ClientSize.Height
-        Dim newHeigth As Integer
+        Dim newHeight As Integer
         If Math.Abs(heightLeft) > 20 Then
-            newHeigth = ClientSize.Height + 10 * Math.Sign(heightLeft)
+            newHeight = ClientSize.Height + 10 * Math.Sign(heightLeft)
         ElseIf Math.Abs(heightLeft) > 10 Then
-            newHeigth = ClientSize.Height + 5 * Math.Sign(heightLeft)
+            newHeight = ClientSize.Height + 5 * Math.Sign(heightLeft)
         Else
-            newHeigth = ClientSize.Height + 2 * Math.Sign(heightLeft)
+            newHeight = ClientSize.Height + 2 * Math.Sign(heightLeft)
         End If
-        If Math.Sign(PreferredHeight - newHeigth) <> Math.Sign(heightLeft) OrElse PreferredHeight = newHeigth Then
+        If Math.Sign(PreferredHeight - newHeight) <> Math.Sign(heightLeft) OrElse PreferredHeight = newHeight Then
             ClientSize = New Size(ClientSize.Width, PreferredHeight)
             tmrHeight.Stop()
         Else
-            ClientSize = New Size(ClientSize.Width, newHeigth)
+            ClientSize = New Size(ClientSize.Width, newHeight)
         End If
     End Sub
 #End Region

@@ -74,7 +74,7 @@ Public Class BilderTests
         NeuesBild(fotos, "kuchen.jpg", 30, 40, ImageFormat.Jpeg)
         Dim notiz = Path.Combine(fotos, "notiz.txt")
         File.WriteAllText(notiz, "kein Bild")
-        mdlKochbuch.Einstellungen.LetzerBilderOrdner = fotos
+        mdlKochbuch.Einstellungen.LetzterBilderOrdner = fotos
         Using fenster = Hauptfenster()
             Dim rezept = NeuesRezept(fenster)
             Dim bereich = Bildbereich(fenster)
@@ -102,7 +102,7 @@ Public Class BilderTests
             Assert.Equal("Bild 3 von 3", Feld(Of Label)(bereich, "lblVorschau").Text)
             Dim bilderOrdner = Path.Combine(ordner, "RezepteBilder")
             Assert.Equal({"kuchen.jpg", "suppe (2).png", "suppe.png"}, Directory.GetFiles(bilderOrdner).Select(AddressOf Path.GetFileName).OrderBy(Function(n) n))
-            Assert.Equal(fotos.TrimEnd(Path.DirectorySeparatorChar), mdlKochbuch.Einstellungen.LetzerBilderOrdner)
+            Assert.Equal(fotos.TrimEnd(Path.DirectorySeparatorChar), mdlKochbuch.Einstellungen.LetzterBilderOrdner)
             ' A read-only recipe pane takes no drop.
             Feld(Of RecipeView)(fenster, "recipeView").ReadOnly = True
             Aufrufen(bereich, "ctrImage_DragDrop", bereich, e)
@@ -221,7 +221,7 @@ Public Class BilderTests
                 Warten(500)
                 Assert.Equal(New Size(30, 40), bild.Image.Size)
                 Assert.Equal(0, bild.Left)
-                Aufrufen(groß, "picClose_Click")
+                Aufrufen(groß, "navigation_CloseClicked")
                 Assert.False(groß.Visible)
             End Using
             fenster.Close()

@@ -297,7 +297,7 @@ Public Class MenueTests
     <Fact>
     Public Sub J91_SchreibgeschütztNurAnsehen()
         Dim dialog = Öffnen()
-        Aufrufen(dialog, "SchreigeschütztÄndern", True)
+        Aufrufen(dialog, "SchreibgeschütztÄndern", True)
         Assert.False(Feld(Of Button)(dialog, "cmdMenüHinzufügen").Enabled)
         Assert.False(Feld(Of Button)(dialog, "cmdRezeptHinzufügen").Enabled)
         Assert.False(Feld(Of Button)(dialog, "cmdMenüEntfernen").Enabled)

@@ -244,8 +244,8 @@ Public Class SuchenTests
                                                     dnd.GetType.GetField("tracking", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(dnd, False)
                                                 End Sub) With {.IsBackground = True}
             beenden.Start()
-            Aufrufen(suchfenster, "lstSuchErgebnisse_MouseDown", liste, New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
-            Aufrufen(suchfenster, "lstSuchErgebnisse_MouseMove", liste, New MouseEventArgs(MouseButtons.Left, 0, 30, 30, 0))
+            Aufrufen(suchfenster, "lsvSuchergebnisse_MouseDown", liste, New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
+            Aufrufen(suchfenster, "lsvSuchergebnisse_MouseMove", liste, New MouseEventArgs(MouseButtons.Left, 0, 30, 30, 0))
             Assert.Equal({CInt(liste.Items(1).Name)}, DirectCast(gezogen, Integer()))
             Assert.Equal(DragDropEffects.Link, effekte)
             fenster.Close()

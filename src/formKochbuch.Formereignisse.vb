@@ -233,8 +233,8 @@ Partial Public Class formKochbuch
                         ' Y*10+3 for the third Advent of year Y, so the same Advent is not
                         ' offered again in the same year.
                         If einstellungen.Advent < (now.Year * 10 + advent) Then
-                            Dim syncHinweis As New frmAdvent
-                            syncHinweis.ShowIfOnline(Me, advent)
+                            Dim newAdvent As New frmAdvent
+                            newAdvent.ShowIfOnline(Me, advent)
                         End If
                     End If
                 End If

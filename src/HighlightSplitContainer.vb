@@ -11,7 +11,7 @@ Public Class HighlightSplitContainer
 
     Protected Overrides Sub OnMouseEnter(e As EventArgs)
         If SplitterRectangle.Contains(PointToClient(MousePosition)) Then
-            Using g = CreateGraphics(), stift As New Pen(highlightColor), pinsel = stift.Brush
+            Using g = CreateGraphics(), pinsel As New SolidBrush(highlightColor)
                 g.FillRectangle(pinsel, SplitterRectangle)
             End Using
         End If
